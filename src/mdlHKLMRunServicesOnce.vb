@@ -1,0 +1,130 @@
+Module mdlHKLMRunServicesOnce
+    ''' <summary>
+    ''' Fills the main list view with the live RunServicesOnce values, checked, followed by the
+    ''' entries kept in the holding area, unchecked.
+    ''' </summary>
+    Sub GetHKLMRunServicesOnceList()
+        On Error Resume Next
+        UpdateColumns()
+        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServicesOnce", False)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServicesOnce", False)
+        Dim Path As String
+        Dim Sub1(Registry.ValueCount) As String
+        Sub1 = Registry.GetValueNames
+        Dim Sub2(RegistryDeleted.ValueCount) As String
+        Sub2 = RegistryDeleted.GetValueNames
+        Dim a As Integer
+        Dim b As Integer
+        'Update ListView
+        frmMain.lstView.Clear() 'Clear listview
+        ' Sorting stays off while filling so each new item lands at the end and the indexes a and
+        ' Registry.ValueCount + b address the item just added.
+        frmMain.lstView.Sorting = SortOrder.None 'Set sorting order
+        'Add listview columns
+        frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSNAME, SizeName, HorizontalAlignment.Left)
+        frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSPATH, SizePath, HorizontalAlignment.Left)
+        For a = 0 To Registry.ValueCount 'Add data to listview
+            'Add data to listview
+            frmMain.lstView.Items.Add(Sub1(a))
+            frmMain.lstView.Items.Item(a).Checked = True
+            frmMain.lstView.Items.Item(a).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
+            'Geting path from value
+            Path = Registry.GetValue(frmMain.lstView.Items.Item(a).Text)
+            frmMain.lstView.Items.Item(a).SubItems(1).Text = Path
+        Next
+        For b = 0 To RegistryDeleted.ValueCount
+            frmMain.lstView.Items.Add(Sub2(b))
+            ' Held entries come after the live ones, so their index is offset by the live value
+            ' count.
+            frmMain.lstView.Items.Item(Registry.ValueCount + b).Checked = False
+            frmMain.lstView.Items.Item(Registry.ValueCount + b).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
+            Path = RegistryDeleted.GetValue(frmMain.lstView.Items.Item(Registry.ValueCount + b).Text)
+            frmMain.lstView.Items.Item(Registry.ValueCount + b).SubItems(1).Text = Path
+        Next
+        ' Sorting is switched on only after both loops so the finished list is reordered by name
+        ' once.
+        frmMain.lstView.Sorting = SortOrder.Ascending 'Set sorting order
+    End Sub
+
+    ''' <summary>
+    ''' Adds or overwrites a RunServicesOnce value, creating the key first because OpenSubKey
+    ''' returns Nothing for a missing key.
+    ''' </summary>
+    Function CreateHKLMRunServicesOnceKey(Name As String, Path As String) As Boolean
+        On Error Resume Next
+        'Declares Registry Create
+        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion", True)
+        'Create RunServicesOnce key if it does not exist
+        Registry.CreateSubKey("RunServicesOnce")
+        Registry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServicesOnce", True)
+        'If RunServicesOnce value == value yes we true
+        Registry.SetValue(Name, Path)
+        ' Errors above are skipped rather than raised, so success is judged by reading the value
+        ' back.
+        If Registry.GetValue(Name) = Path Then
+            CreateHKLMRunServicesOnceKey = True
+            Exit Function
+        Else
+            CreateHKLMRunServicesOnceKey = False
+            Exit Function
+        End If
+    End Function
+    'MAIN KEY
+    Function DeleteHKLMRunServicesOnceKey(Name As String) As Boolean
+        ' Moves a live value into the holding area and returns True only when it is gone from
+        ' RunServicesOnce and copied across.
+        On Error GoTo BugFunction
+        'Declares Registry Delete
+        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServicesOnce", True)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServicesOnce", True)
+        Dim Path As String
+        ' The path is read before deletion because it is needed afterwards for the copy.
+        Path = Registry.GetValue(Name)
+        ' After this the value reads back as Nothing, which VB compares equal to an empty string
+        ' in the check below.
+        Registry.DeleteValue(Name)
+        'If value deleted
+        If Registry.GetValue(Name) = "" Then
+            RegistryDeleted.SetValue(Name, Path)
+            DeleteHKLMRunServicesOnceKey = True
+            Exit Function
+        End If
+' Both an error and a value still present after deletion end here and return False.
+BugFunction:
+        DeleteHKLMRunServicesOnceKey = False
+        Exit Function
+    End Function
+    'CUSTOM ITEMS
+    Function RestoreHKLMRunServicesOnceKey(Name As String) As Boolean
+        ' This opens RunServicesOnce without creating it, so if that key is absent the write
+        ' fails, False is returned and the entry stays in the holding area.
+        On Error GoTo BugFunction
+        'Declares Registry Restore
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServicesOnce", True)
+        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServicesOnce", True)
+        Dim Path As String = RegistryDeleted.GetValue(Name)
+        Registry.SetValue(Name, Path)
+        ' The held copy is removed only after the write succeeded, so a failed write leaves the
+        ' entry in the holding area.
+        RegistryDeleted.DeleteValue(Name)
+        RestoreHKLMRunServicesOnceKey = True
+        Exit Function
+BugFunction:
+        RestoreHKLMRunServicesOnceKey = False
+        Exit Function
+    End Function
+    'MAIN KEY
+    Function DeleteHKLMRunServicesOnceMainKey(Name As String) As Boolean
+        ' Permanent removal touches only the holding area, never the live RunServicesOnce key. A
+        ' name not present there raises and returns False.
+        On Error GoTo BugFunction
+        'Declares Registry Delete
+        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServicesOnce", True)
+        Registry.DeleteValue(Name)
+        DeleteHKLMRunServicesOnceMainKey = True
+        Exit Function
+BugFunction:
+        DeleteHKLMRunServicesOnceMainKey = False
+        Exit Function
+    End Function
+End Module

@@ -27,7 +27,7 @@ Module mdlSettings
             Process.Start(Environ("windir") & "\regedit.exe", "/s " & Chr(34) & My.Application.Info.DirectoryPath & "\DefaultSettings.reg" & Chr(34))
             ' A new instance reads the imported values from the start, and End then closes this
             ' one.
-            Process.Start(My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe")
+            Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, My.Application.Info.AssemblyName & ".exe"))
             End
         End If
         GetLanguageList()

@@ -1,0 +1,88 @@
+Imports System.Reflection
+
+''' <summary>
+''' Starts the program's main window the way its start does, on a registry of the tests' own
+''' (HOME and MONO_REGISTRY_PATH point at folders of the test run), and answers message boxes.
+''' </summary>
+Module TestHost
+    Public Const SettingsKey As String = "SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List"
+    Public Const CurrentVersion As String = "SOFTWARE\Microsoft\Windows\CurrentVersion"
+
+    ''' <summary>
+    ''' Empties both hives and writes the settings that the first run would have imported, with
+    ''' Tab as the remembered list.
+    ''' </summary>
+    Public Sub Seed(ByVal Tab As String)
+        Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE", False)
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE", False)
+        Dim Key = Registry.CurrentUser.CreateSubKey(SettingsKey)
+        Key.SetValue("Build", "3")
+        Key.SetValue("Language", "English")
+        Key.SetValue("CurrentTab", Tab)
+        Key.SetValue("ButtonShowImage", "No")
+    End Sub
+
+    ''' <summary>
+    ''' Writes values into a key of HKCU or HKLM, creating it.
+    ''' </summary>
+    Public Sub Values(ByVal Hive As RegistryKey, ByVal Path As String, ByVal ParamArray NameValue() As String)
+        Dim Key = Hive.CreateSubKey(Path)
+        For i As Integer = 0 To NameValue.Length - 1 Step 2
+            Key.SetValue(NameValue(i), NameValue(i + 1))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Drops the forms of an earlier test and shows a new main window, whose Load runs
+    ''' LoadSettings.
+    ''' </summary>
+    Public Function StartMain() As frmMain
+        With StartUp_List.My.MyProject.Forms
+            .frmMain = Nothing
+            .frmSettings = Nothing
+            .frmNew = Nothing
+            .frmEdit = Nothing
+            .frmAbout = Nothing
+            .frmMain.Show()
+            Return .frmMain
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Calls a form's own event handler by name.
+    ''' </summary>
+    Public Sub Handler(ByVal Form As Form, ByVal Name As String, Optional ByVal e As EventArgs = Nothing)
+        Form.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, New Object() {Form, e})
+    End Sub
+
+    ''' <summary>
+    ''' Selects a row as a click does and lets the window's timer take it up.
+    ''' </summary>
+    Public Sub SelectRow(ByVal Main As frmMain, ByVal Name As String)
+        For Each Item As ListViewItem In Main.lstView.Items
+            Item.Selected = (Item.Text = Name)
+        Next
+        Handler(Main, "Timer_Tick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Runs Action and closes every message box it opens, returning their texts.
+    ''' </summary>
+    Public Function Answer(ByVal Action As Action) As String
+        Dim Texts As String = ""
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each Box As Form In Application.OpenForms
+                                        If Box.GetType().Name = "MessageBoxForm" Then
+                                            Texts &= CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box))
+                                            Box.Close()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        Closer.Start()
+        Action()
+        Closer.Dispose()
+        Return Texts
+    End Function
+End Module

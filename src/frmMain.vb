@@ -25,7 +25,7 @@ Public Class frmMain
 
         Dim objRegKey As RegistryKey
 
-        objRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List", True)
+        objRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List", True)
 
         ' Str$ adds a leading space for non-negative numbers, so 800 is stored as " 800". Whatever
         ' reads these values must tolerate that space.
@@ -54,7 +54,7 @@ Public Class frmMain
 
         ' Opening an HKLM key for writing without admin rights throws. Under Resume Next, the two
         ' writes below are then skipped and only the per-user values are kept.
-        objRegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Sample Author\StartUp List", True)
+        objRegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List", True)
 
         objRegKey.SetValue("Version", "1.1")
         objRegKey.SetValue("Build", "3")
@@ -896,7 +896,7 @@ L0:
 
         ' The current bounds are written before LoadSettings runs, so the key already holds the
         ' present window position and size at that point.
-        objRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List", True)
+        objRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List", True)
 
         objRegKey.SetValue("WindowLeft", Str$(Me.Location.X))
         objRegKey.SetValue("WindowTop", Str$(Me.Location.Y))
@@ -934,7 +934,7 @@ L0:
 
         Dim objRegKey As RegistryKey
 
-        objRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List", True)
+        objRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List", True)
 
 
         objRegKey.SetValue("NameColumnSize", Str$(lstView.Columns(0).Width))

@@ -7,7 +7,7 @@ Public Class frmSettings
         On Error Resume Next
         Dim RegistryKey As Microsoft.Win32.RegistryKey
         RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey ( _
-            "SOFTWARE\© RenteMex\StartUp List", True)
+            "SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List", True)
         ' All settings are stored as strings: flags as "Yes"/"No" and sizes as decimal text, for
         ' example 16 becomes "16". Each size is at least 5, the spinners' minimum.
         RegistryKey.SetValue("Language", cmbLanguage.Text.ToString())

@@ -53,7 +53,7 @@ Module mdlStartUpAll
         Next
         ' Disabled entries are kept as registry values, with the display name as the value name
         ' and the target as its data, and they are listed unchecked.
-        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Author\StartUp List\Deleted\StartUp", True)
+        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim s(ActiveTaskRegistry.ValueCount) As String
         s = ActiveTaskRegistry.GetValueNames
         i = 0
@@ -98,7 +98,7 @@ L0:
         Dim objFile As IWshRuntimeLibrary.File = objFS.GetFile(GetStartUpAllFolder() + "\" + Name)
         objFile.Delete()
         DeleteStartUpAllKey = True
-        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Author\StartUp List\Deleted\StartUp", True)
+        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         ' The value name is stored without ".lnk" because the restore step always appends it.
         If Microsoft.VisualBasic.Right(Name, 4) = ".lnk" Then
             Name = Microsoft.VisualBasic.Left(Name, Microsoft.VisualBasic.Len(Name) - 4)
@@ -113,7 +113,7 @@ L0:
     ''' </summary>
     Public Function RestoreStartUpAllKey(ByVal Name As String) As Boolean
         On Error GoTo L0
-        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Author\StartUp List\Deleted\StartUp", True)
+        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim wsh As New IWshRuntimeLibrary.WshShell
         Dim oShLink As IWshRuntimeLibrary.WshShortcut = wsh.CreateShortcut(GetStartUpAllFolder() + "\" + Name + ".lnk")
         oShLink.TargetPath = ActiveTaskRegistry.GetValue(Name)
@@ -133,7 +133,7 @@ L0:
     ''' </summary>
     Public Function DeleteStartUpAllMainKey(ByVal Name As String) As Boolean
         On Error GoTo L0
-        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Author\StartUp List\Deleted\StartUp", True)
+        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         ActiveTaskRegistry.DeleteValue(Name)
         Return True
 L0:
@@ -178,7 +178,7 @@ Module mdlStartUpUser
             End If
             R = Dir()
         Next
-        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Example Author\StartUp List\Deleted\StartUp", True)
+        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim s(ActiveTaskRegistry.ValueCount) As String
         s = ActiveTaskRegistry.GetValueNames
         i = 0
@@ -214,7 +214,7 @@ L0:
         Dim objFile As IWshRuntimeLibrary.File = objFS.GetFile(GetStartUpUserFolder() + "\" + Name)
         objFile.Delete()
         DeleteStartUpUserKey = True
-        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Example Author\StartUp List\Deleted\StartUp", True)
+        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         If Microsoft.VisualBasic.Right(Name, 4) = ".lnk" Then
             Name = Microsoft.VisualBasic.Left(Name, Microsoft.VisualBasic.Len(Name) - 4)
         End If
@@ -225,7 +225,7 @@ L0:
     End Function
     Public Function RestoreStartUpUserKey(ByVal Name As String) As Boolean
         On Error GoTo L0
-        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Example Author\StartUp List\Deleted\StartUp", True)
+        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim wsh As New IWshRuntimeLibrary.WshShell
         Dim oShLink As IWshRuntimeLibrary.WshShortcut = wsh.CreateShortcut(GetStartUpUserFolder() + "\" + Name + ".lnk")
         oShLink.TargetPath = ActiveTaskRegistry.GetValue(Name)
@@ -239,7 +239,7 @@ L0:
     End Function
     Public Function DeleteStartUpUserMainKey(ByVal Name As String) As Boolean
         On Error GoTo L0
-        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Example Author\StartUp List\Deleted\StartUp", True)
+        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         ActiveTaskRegistry.DeleteValue(Name)
         Return True
 L0:

@@ -9,7 +9,7 @@ Module mdlHKCURun
         UpdateColumns()
         Dim i As Integer
         Dim Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", False)
-        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\Run", False)
+        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", False)
         Dim Txt As String
         Dim Names(Key.ValueCount) As String
         Names = Key.GetValueNames()
@@ -61,7 +61,7 @@ Module mdlHKCURun
     Public Function DeleteHKCURunKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
         Dim Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
-        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\Run", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", True)
 
         ' The copy into the backup comes before the delete from Run, so a failure in between
         ' leaves the entry in both keys rather than in neither. The backup key is only opened,
@@ -76,7 +76,7 @@ Error1:
     End Function
     Public Function RestoreHKCURunKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\Run", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", True)
         Dim Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion", True)
         Key.CreateSubKey("Run")
         Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
@@ -93,7 +93,7 @@ Error1:
     End Function
     Public Function DeleteHKCURunMainKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\Run", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", True)
         ' Permanent removal that touches only the backup key. A name that is not there makes
         ' DeleteValue raise, giving False.
         KeyDeleted.DeleteValue(Name)

@@ -9,7 +9,7 @@ Module mdlHKCURunOnce
         UpdateColumns()
         Dim i As Integer
         Dim Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", False)
-        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\RunOnce", False)
+        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", False)
         Dim Txt As String
         Dim Names(Key.ValueCount) As String
         Names = Key.GetValueNames()
@@ -61,7 +61,7 @@ Module mdlHKCURunOnce
     Public Function DeleteHKCURunOnceKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
         Dim Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", True)
-        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\RunOnce", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", True)
 
         ' The backup write happens before the delete from RunOnce, so an error between them
         ' duplicates the entry rather than losing it. The backup key must already exist. If it
@@ -75,7 +75,7 @@ Error1:
     End Function
     Public Function RestoreHKCURunOnceKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\RunOnce", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", True)
         Dim Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion", True)
         Key.CreateSubKey("RunOnce")
         Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", True)
@@ -91,7 +91,7 @@ Error1:
     End Function
     Public Function DeleteHKCURunOnceMainKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\RunOnce", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", True)
         ' Deletes only the parked copy, with no way back. A missing name raises and returns False.
         KeyDeleted.DeleteValue(Name)
         Return True

@@ -9,7 +9,7 @@ Module mdlHKLMRun
         UpdateColumns()
         Dim i As Integer
         Dim Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", False)
-        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\Run", False)
+        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", False)
         Dim Txt As String
         Dim Names(Key.ValueCount) As String
         Names = Key.GetValueNames()
@@ -62,7 +62,7 @@ Module mdlHKLMRun
         ' Opening LocalMachine keys for writing needs administrator rights. Without them,
         ' OpenSubKey raises and the jump to Error1 returns False with nothing changed.
         Dim Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
-        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\Run", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", True)
 
         Dim Path As String = Key.GetValue(Name)
         Key.DeleteValue(Name)
@@ -79,7 +79,7 @@ Error1:
     End Function
     Public Function RestoreHKLMRunKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\Run", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", True)
         Dim Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion", True)
         Key.CreateSubKey("Run")
         Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
@@ -96,7 +96,7 @@ Error1:
     End Function
     Public Function DeleteHKLMRunMainKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\Run", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", True)
         ' Final removal from the machine-wide backup only. Run is untouched, and a missing name
         ' raises, giving False.
         KeyDeleted.DeleteValue(Name)

@@ -9,7 +9,7 @@ Module mdlHKLMRunOnce
         UpdateColumns()
         Dim i As Integer
         Dim Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", False)
-        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\RunOnce", False)
+        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", False)
         Dim Txt As String
         Dim Names(Key.ValueCount) As String
         Names = Key.GetValueNames()
@@ -63,7 +63,7 @@ Module mdlHKLMRunOnce
         ' Writable LocalMachine access requires administrator rights. If it is refused, OpenSubKey
         ' raises and Error1 returns False before anything changes.
         Dim Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", True)
-        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\RunOnce", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", True)
 
         Dim Path As String = Key.GetValue(Name)
         Key.DeleteValue(Name)
@@ -80,7 +80,7 @@ Error1:
     End Function
     Public Function RestoreHKLMRunOnceKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\RunOnce", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", True)
         Dim Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion", True)
         Key.CreateSubKey("RunOnce")
         Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", True)
@@ -97,7 +97,7 @@ Error1:
     End Function
     Public Function DeleteHKLMRunOnceMainKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Sample Author\StartUp List\Deleted\Registry\RunOnce", True)
+        Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", True)
         ' Irreversible removal from the machine-wide RunOnce backup. A name not present raises and
         ' returns False.
         KeyDeleted.DeleteValue(Name)

@@ -7,7 +7,7 @@ Module mdlHKLMRunOnceEx
         On Error Resume Next
         UpdateColumns()
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnceEx", False)
-        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunOnceEx", False)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnceEx", False)
         Dim Path As String
         Dim Sub1(Registry.ValueCount) As String
         Sub1 = Registry.GetValueNames
@@ -76,7 +76,7 @@ Module mdlHKLMRunOnceEx
         On Error GoTo BugFunction
         'Declares Registry Delete
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnceEx", True)
-        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunOnceEx", True)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnceEx", True)
         Dim Path As String
         ' The path is read before deletion because it is needed afterwards for the copy.
         Path = Registry.GetValue(Name)
@@ -100,7 +100,7 @@ BugFunction:
         ' Moves a held entry back into RunOnceEx, recreating that key if it is absent.
         On Error GoTo BugFunction
         'Declares Registry Restore
-        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunOnceEx", True)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnceEx", True)
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion", True)
         Registry.CreateSubKey("RunOnceEx")
         Registry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnceEx", True)
@@ -121,7 +121,7 @@ BugFunction:
         ' Permanent removal touches only the holding area, never the live RunOnceEx key. A name
         ' not present there raises and returns False.
         On Error GoTo BugFunction
-        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunOnceEx", True)
+        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnceEx", True)
         Registry.DeleteValue(Name)
         DeleteHKLMRunOnceExMainKey = True
         Exit Function

@@ -7,7 +7,7 @@ Module mdlHKLMRunServicesOnce
         On Error Resume Next
         UpdateColumns()
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServicesOnce", False)
-        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServicesOnce", False)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServicesOnce", False)
         Dim Path As String
         Dim Sub1(Registry.ValueCount) As String
         Sub1 = Registry.GetValueNames
@@ -76,7 +76,7 @@ Module mdlHKLMRunServicesOnce
         On Error GoTo BugFunction
         'Declares Registry Delete
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServicesOnce", True)
-        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServicesOnce", True)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServicesOnce", True)
         Dim Path As String
         ' The path is read before deletion because it is needed afterwards for the copy.
         Path = Registry.GetValue(Name)
@@ -100,7 +100,7 @@ BugFunction:
         ' fails, False is returned and the entry stays in the holding area.
         On Error GoTo BugFunction
         'Declares Registry Restore
-        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServicesOnce", True)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServicesOnce", True)
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServicesOnce", True)
         Dim Path As String = RegistryDeleted.GetValue(Name)
         Registry.SetValue(Name, Path)
@@ -119,7 +119,7 @@ BugFunction:
         ' name not present there raises and returns False.
         On Error GoTo BugFunction
         'Declares Registry Delete
-        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServicesOnce", True)
+        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServicesOnce", True)
         Registry.DeleteValue(Name)
         DeleteHKLMRunServicesOnceMainKey = True
         Exit Function

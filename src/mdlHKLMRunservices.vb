@@ -7,7 +7,7 @@ Module mdlHKLMRunservices
         On Error Resume Next
         UpdateColumns()
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServices", False)
-        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServices", False)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServices", False)
         Dim Path As String
         Dim Sub1(Registry.ValueCount) As String
         Sub1 = Registry.GetValueNames
@@ -75,7 +75,7 @@ Module mdlHKLMRunservices
         On Error GoTo BugFunction
         'Declares Registry Delete
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServices", True)
-        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServices", True)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServices", True)
         Dim Path As String
         ' The path is read before deletion because it is needed afterwards for the copy.
         Path = Registry.GetValue(Name)
@@ -98,7 +98,7 @@ BugFunction:
         ' Moves a held entry back into RunServices, recreating that key if it is absent.
         On Error GoTo BugFunction
         'Declares Registry Restore
-        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServices", True)
+        Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServices", True)
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion", True)
         Registry.CreateSubKey("RunServices")
         Registry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServices", True)
@@ -119,7 +119,7 @@ BugFunction:
         ' not present there raises and returns False.
         On Error GoTo BugFunction
         'Declares Registry Delete
-        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Example Developer\StartUp List\Deleted\Registry\RunServices", True)
+        Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServices", True)
         Registry.DeleteValue(Name)
         DeleteHKLMRunServicesMainKey = True
         Exit Function

@@ -49,8 +49,8 @@ Module mdlSettings
         '//////////////////////////////////////////////////////////////
         If IsNT() = True Then
             ' A missing AdminCheck value is not "No", so the rights check runs by default. Only
-            ' "No" skips it and assumes HKLM write rights. On a platform other than NT,
-            ' blnHKLMRight is not set here.
+            ' "No" skips it and assumes HKLM write rights. On a platform other than NT there are
+            ' no administrator rights to lack, so blnHKLMRight is True.
             If reg.GetValue("AdminCheck") <> "No" Then
                 blnHKLMRight = IsAdmin()
                 frmSettings.chkAdminCheck.Checked = True
@@ -58,6 +58,8 @@ Module mdlSettings
                 blnHKLMRight = True
                 frmSettings.chkAdminCheck.Checked = False
             End If
+        Else
+            blnHKLMRight = True
         End If
 
         Dim vrt As Size

@@ -7,14 +7,18 @@ Imports System.Reflection
 Module TestHost
     Public Const SettingsKey As String = "SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List"
     Public Const CurrentVersion As String = "SOFTWARE\Microsoft\Windows\CurrentVersion"
+    Public Messages As String
+    Private WithEvents Closer As Timer
 
     ''' <summary>
-    ''' Empties both hives and writes the settings that the first run would have imported, with
-    ''' Tab as the remembered list.
+    ''' Empties both hives but for the key that Windows always holds, and writes the settings
+    ''' that the first run would have imported, with Tab as the remembered list.
     ''' </summary>
     Public Sub Seed(ByVal Tab As String)
         Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE", False)
         Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE", False)
+        Registry.CurrentUser.CreateSubKey(CurrentVersion)
+        Registry.LocalMachine.CreateSubKey(CurrentVersion)
         Dim Key = Registry.CurrentUser.CreateSubKey(SettingsKey)
         Key.SetValue("Build", "3")
         Key.SetValue("Language", "English")
@@ -33,8 +37,26 @@ Module TestHost
     End Sub
 
     ''' <summary>
+    ''' Reads a value of HKCU or HKLM, Nothing where the key or value is missing.
+    ''' </summary>
+    Public Function Value(ByVal Hive As RegistryKey, ByVal Path As String, ByVal Name As String) As Object
+        Dim Key = Hive.OpenSubKey(Path)
+        Return If(Key Is Nothing, Nothing, Key.GetValue(Name))
+    End Function
+
+    ''' <summary>
+    ''' The shown row of that name, Nothing if the list has none.
+    ''' </summary>
+    Public Function Row(ByVal Main As frmMain, ByVal Name As String) As ListViewItem
+        For Each Item As ListViewItem In Main.lstView.Items
+            If Item.Text = Name Then Return Item
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
     ''' Drops the forms of an earlier test and shows a new main window, whose Load runs
-    ''' LoadSettings.
+    ''' LoadSettings. From here on, message boxes are answered.
     ''' </summary>
     Public Function StartMain() As frmMain
         With StartUp_List.My.MyProject.Forms
@@ -43,6 +65,9 @@ Module TestHost
             .frmNew = Nothing
             .frmEdit = Nothing
             .frmAbout = Nothing
+            If Closer IsNot Nothing Then Closer.Dispose()
+            Closer = New Timer With {.Interval = 200, .Enabled = True}
+            Messages = ""
             .frmMain.Show()
             Return .frmMain
         End With
@@ -66,23 +91,15 @@ Module TestHost
     End Sub
 
     ''' <summary>
-    ''' Runs Action and closes every message box it opens, returning their texts.
+    ''' Closes each message box that the window opens, keeping its text in Messages.
     ''' </summary>
-    Public Function Answer(ByVal Action As Action) As String
-        Dim Texts As String = ""
-        Dim Closer As New Timer With {.Interval = 200}
-        AddHandler Closer.Tick, Sub()
-                                    For Each Box As Form In Application.OpenForms
-                                        If Box.GetType().Name = "MessageBoxForm" Then
-                                            Texts &= CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box))
-                                            Box.Close()
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
-        Closer.Start()
-        Action()
-        Closer.Dispose()
-        Return Texts
-    End Function
+    Private Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
+        For Each Box As Form In Application.OpenForms
+            If Box.GetType().Name = "MessageBoxForm" Then
+                Messages &= CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box))
+                Box.Close()
+                Exit For
+            End If
+        Next
+    End Sub
 End Module

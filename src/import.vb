@@ -59,10 +59,10 @@ Module mdlStartUpAll
         i = 0
         For i = 0 To ActiveTaskRegistry.ValueCount
             frmMain.lstView.Items.Add(s(i))
-            frmMain.lstView.Items.Item(intFileCount + i - 1).Checked = False
-            frmMain.lstView.Items.Item(intFileCount + i - 1).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
+            frmMain.lstView.Items.Item(intFileCount + i).Checked = False
+            frmMain.lstView.Items.Item(intFileCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
             R = ActiveTaskRegistry.GetValue(s(i))
-            frmMain.lstView.Items.Item(intFileCount + i - 1).SubItems.Item(1).Text = R
+            frmMain.lstView.Items.Item(intFileCount + i).SubItems.Item(1).Text = R
         Next
         ' Sorting is switched on only after every index-based access is done.
         frmMain.lstView.Sorting = System.Windows.Forms.SortOrder.Ascending

@@ -46,7 +46,6 @@ Partial Class frmEdit
         '
         'btnBrowse
         '
-        Me.btnBrowse.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnBrowse.Location = New System.Drawing.Point(308, 123)
         Me.btnBrowse.Name = "btnBrowse"
         Me.btnBrowse.Size = New System.Drawing.Size(75, 23)

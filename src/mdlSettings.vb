@@ -232,18 +232,18 @@ Module mdlSettings
         ' NumericUpDown.Value throws if the number is outside its Minimum and Maximum. The error
         ' is skipped, so the control keeps its old value while the menu still uses the stored
         ' size.
-        frmSettings.nup1.Value = Val(reg.GetValue("MenuIconSizeHeight", "25"))
+        frmSettings.nup1.Value = Val(reg.GetValue("MenuIconSizeWidth", "25"))
         vrt.Width = Val(reg.GetValue("MenuIconSizeWidth", "25"))
-        frmSettings.nup2.Value = Val(reg.GetValue("MenuIconSizeWidth", "25"))
+        frmSettings.nup2.Value = Val(reg.GetValue("MenuIconSizeHeight", "25"))
         ' vrt is a Size structure, so the menu gets its own copy and reusing vrt below does not
         ' change it.
         frmMain.pmnuContext.ImageScalingSize = vrt
 
         '----------------------- Buttons load ------------------------'
         vrt.Height = Val(reg.GetValue("ButtonImageSizeHeight", "25"))
-        frmSettings.nupButtonImage1.Value = Val(reg.GetValue("ButtonImageSizeHeight", "25"))
+        frmSettings.nupButtonImage1.Value = Val(reg.GetValue("ButtonImageSizeWidth", "25"))
         vrt.Width = Val(reg.GetValue("ButtonImageSizeWidth", "25"))
-        frmSettings.nupButtonImage2.Value = Val(reg.GetValue("ButtonImageSizeWidth", "25"))
+        frmSettings.nupButtonImage2.Value = Val(reg.GetValue("ButtonImageSizeHeight", "25"))
         ' The size is set before any image is added, because changing an ImageList's ImageSize
         ' discards the images it already holds.
         frmMain.ImageList.ImageSize = vrt
@@ -433,8 +433,8 @@ Module mdlSettings
     End Function
 
     ''' <summary>
-    ''' Searches the CLSID key names under HKEY_CLASSES_ROOT for one exact name. This function has
-    ''' no error handler of its own.
+    ''' Searches the CLSID key names under HKEY_CLASSES_ROOT for one name, in any case, as the
+    ''' registry compares key names. This function has no error handler of its own.
     ''' </summary>
     Public Function CheckCLSID() As Boolean
         Dim reg As RegistryKey
@@ -447,7 +447,7 @@ Module mdlSettings
 
         ' The loop bound comes from SubKeyCount, not from the length of names.
         For i = 0 To reg.SubKeyCount - 1
-            If names(i) = "{D59F86C0-4FE2-4da8-B988-C967557F4A25}" Then
+            If StrComp(names(i), "{D59F86C0-4FE2-4da8-B988-C967557F4A25}", CompareMethod.Text) = 0 Then
                 Return True
             End If
         Next

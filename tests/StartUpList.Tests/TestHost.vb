@@ -91,12 +91,30 @@ Module TestHost
     End Sub
 
     ''' <summary>
-    ''' Closes each message box that the window opens, keeping its text in Messages.
+    ''' Runs Opener, which shows Dialog modally, and then one step each time the window's message
+    ''' loop finds Dialog still on screen; the last step must close it.
+    ''' </summary>
+    Public Sub WhileShown(ByVal Dialog As Form, ByVal Opener As Action, ByVal ParamArray Steps() As Action)
+        Dim Done As Integer = 0
+        Dim Waiter As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler Waiter.Tick, Sub()
+                                    If Not Dialog.Visible OrElse Done = Steps.Length Then Exit Sub
+                                    Done += 1
+                                    Steps(Done - 1)()
+                                End Sub
+        Opener()
+        Waiter.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Closes each message box or file dialog that the window opens, keeping a message box's
+    ''' text in Messages.
     ''' </summary>
     Private Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
         For Each Box As Form In Application.OpenForms
-            If Box.GetType().Name = "MessageBoxForm" Then
-                Messages &= CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box))
+            If Box.Modal AndAlso Box.GetType().Assembly Is GetType(Form).Assembly Then
+                Dim Text = Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                If Text IsNot Nothing Then Messages &= CStr(Text.GetValue(Box))
                 Box.Close()
                 Exit For
             End If

@@ -29,7 +29,6 @@ Public Class WshShortcut
             Select Case strLine.Substring(0, intPos)
                 Case "TargetPath" : TargetPath = strLine.Substring(intPos + 1)
                 Case "Arguments" : Arguments = strLine.Substring(intPos + 1)
-                Case "Description" : Description = strLine.Substring(intPos + 1)
             End Select
         Next
     End Sub

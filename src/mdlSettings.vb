@@ -250,12 +250,12 @@ Module mdlSettings
         ' The order of adding fixes the indexes: New 0, Edit 1, Run 2, Refresh 3, Remove 4,
         ' Restore 5. If a file is missing, its Add is skipped and every later image moves down one
         ' index.
-        frmMain.ImageList.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Images\New.png"))
-        frmMain.ImageList.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Images\Edit.png"))
-        frmMain.ImageList.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Images\Run.png"))
-        frmMain.ImageList.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Images\Refresh.png"))
-        frmMain.ImageList.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Images\Remove.png"))
-        frmMain.ImageList.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Images\Restore.png"))
+        frmMain.ImageList.Images.Add(Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "Images", "New.png")))
+        frmMain.ImageList.Images.Add(Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "Images", "Edit.png")))
+        frmMain.ImageList.Images.Add(Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "Images", "Run.png")))
+        frmMain.ImageList.Images.Add(Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "Images", "Refresh.png")))
+        frmMain.ImageList.Images.Add(Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "Images", "Remove.png")))
+        frmMain.ImageList.Images.Add(Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "Images", "Restore.png")))
 
         frmMain.btnNew.ImageIndex = 0
         frmMain.btnEdit.ImageIndex = 1

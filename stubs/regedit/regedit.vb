@@ -16,6 +16,7 @@ Module mdlRegedit
                 Select Case Hive.ToUpperInvariant()
                     Case "HKEY_CURRENT_USER" : Key = Registry.CurrentUser
                     Case "HKEY_LOCAL_MACHINE" : Key = Registry.LocalMachine
+                    Case "HKEY_CLASSES_ROOT" : Key = Registry.ClassesRoot
                 End Select
                 Key = Key.CreateSubKey(Path.Substring(Hive.Length).TrimStart("\"c))
             ElseIf Key IsNot Nothing AndAlso Line.StartsWith("""") Then

@@ -43,4 +43,18 @@ Public Class StartTests
         Assert.Equal("/usr/bin/editor /min", Main.lstView.Items(0).SubItems(1).Text)
         Assert.True(Main.lstView.Items(0).Checked)
     End Sub
+
+    <Fact>
+    Public Sub StartLoadsTheButtonImagesAndPaintsTheButtons()
+        Seed("HKCURun")
+        Values(Registry.CurrentUser, CurrentVersion & "\Run", "Editor", "/usr/bin/editor")
+        Dim Main = StartMain()
+        SelectRow(Main, "Editor")
+        Assert.Equal(6, Main.ImageList.Images.Count)
+        Dim Canvas As New Drawing.Bitmap(200, 50)
+        For Each Button As Button In {Main.btnNew, Main.btnEdit, Main.btnRun, Main.btnRefresh, Main.btnRemove}
+            Assert.Same(Main.ImageList, Button.ImageList)
+            Button.DrawToBitmap(Canvas, New Drawing.Rectangle(0, 0, 200, 50))
+        Next
+    End Sub
 End Class

@@ -23,7 +23,6 @@ Module TestHost
         Key.SetValue("Build", "3")
         Key.SetValue("Language", "English")
         Key.SetValue("CurrentTab", Tab)
-        Key.SetValue("ButtonShowImage", "No")
     End Sub
 
     ''' <summary>

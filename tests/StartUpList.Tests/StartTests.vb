@@ -30,7 +30,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub LaterStartLoadsTheLanguageAndTheRememberedList()
+    Public Sub LaterStartLoadsTheLanguageTheRememberedListAndTheButtonImages()
         Seed("HKCURun")
         Values(Registry.CurrentUser, CurrentVersion & "\Run", "Editor", "/usr/bin/editor /min")
         Dim Main = StartMain()
@@ -42,13 +42,7 @@ Public Class StartTests
         Assert.Equal("Editor", Main.lstView.Items(0).Text)
         Assert.Equal("/usr/bin/editor /min", Main.lstView.Items(0).SubItems(1).Text)
         Assert.True(Main.lstView.Items(0).Checked)
-    End Sub
 
-    <Fact>
-    Public Sub StartLoadsTheButtonImagesAndPaintsTheButtons()
-        Seed("HKCURun")
-        Values(Registry.CurrentUser, CurrentVersion & "\Run", "Editor", "/usr/bin/editor")
-        Dim Main = StartMain()
         SelectRow(Main, "Editor")
         Assert.Equal(6, Main.ImageList.Images.Count)
         Dim Canvas As New Drawing.Bitmap(200, 50)

@@ -563,45 +563,45 @@ L0:
                     blnLoading = False
 
                 Case List.HKLMRun
-                    blnLoading = True
                     ' The HKLM lists and the All Users startup folder require blnHKLMRight.
                     ' Without it, only the message is shown and nothing is changed.
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If DeleteHKLMRunKey(strName) = False Then MsgBox(LANG_ERR_REGDELETE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunList()
                     blnLoading = False
 
                 Case List.HKLMRunOnce
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If DeleteHKLMRunOnceKey(strName) = False Then MsgBox(LANG_ERR_REGDELETE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunOnceList()
                     blnLoading = False
 
                 Case List.HKLMRunOnceEx
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If DeleteHKLMRunOnceExKey(strName) = False Then MsgBox(LANG_ERR_REGDELETE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunOnceExList()
                     blnLoading = False
 
                 Case List.HKLMRunServices
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If DeleteHKLMRunServicesKey(strName) = False Then MsgBox(LANG_ERR_REGDELETE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunServicesList()
                     blnLoading = False
 
                 Case List.HKLMRunServicesOnce
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If DeleteHKLMRunServicesOnceKey(strName) = False Then MsgBox(LANG_ERR_REGDELETE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunServicesOnceList()
                     blnLoading = False
 
                 Case List.StartUpAll
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     ' Startup folder entries pass the path column as well as the name. The
                     ' registry cases need only the value name.
                     If DeleteStartUpAllKey(strName, strPath) = False Then MsgBox(LANG_ERR_LINKDELETE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
@@ -633,43 +633,43 @@ L0:
                     blnLoading = False
 
                 Case List.HKLMRun
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If RestoreHKLMRunKey(strName) = False Then MsgBox(LANG_ERR_REGRESTORE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunList()
                     blnLoading = False
 
                 Case List.HKLMRunOnce
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If RestoreHKLMRunOnceKey(strName) = False Then MsgBox(LANG_ERR_REGRESTORE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunOnceList()
                     blnLoading = False
 
                 Case List.HKLMRunOnceEx
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If RestoreHKLMRunOnceExKey(strName) = False Then MsgBox(LANG_ERR_REGRESTORE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunOnceExList()
                     blnLoading = False
 
                 Case List.HKLMRunServices
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If RestoreHKLMRunServicesKey(strName) = False Then MsgBox(LANG_ERR_REGRESTORE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunServicesList()
                     blnLoading = False
 
                 Case List.HKLMRunServicesOnce
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If RestoreHKLMRunServicesOnceKey(strName) = False Then MsgBox(LANG_ERR_REGRESTORE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetHKLMRunServicesOnceList()
                     blnLoading = False
 
                 Case List.StartUpAll
-                    blnLoading = True
                     If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                    blnLoading = True
                     If RestoreStartUpAllKey(strName) = False Then MsgBox(LANG_ERR_LINKRESTORE, MsgBoxStyle.Critical, "StartUp List") : btnRefresh_Click(sender, e)
                     GetStartUpAllList()
                     blnLoading = False
@@ -732,9 +732,12 @@ L0:
 
     ''' <summary>
     ''' This menu item is only visible for disabled entries, as set by the timer. It uses the
-    ''' MainKey calls, shows no message on failure, and only refreshes.
+    ''' MainKey calls, shows no message on failure, and only refreshes. With nothing selected it
+    ''' does nothing, as strName still holds the row selected last.
     ''' </summary>
     Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
+
+        If Me.lstView.SelectedItems.Count = 0 Then Exit Sub
 
         Select Case StartUp
 
@@ -753,24 +756,24 @@ L0:
                 blnLoading = False
 
             Case List.HKLMRun
-                blnLoading = True
                 If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                blnLoading = True
                 If DeleteHKLMRunMainKey(strName) = False Then btnRefresh_Click(sender, e)
                 blnLoading = True
                 GetHKLMRunList()
                 blnLoading = False
 
             Case List.HKLMRunOnce
-                blnLoading = True
                 If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                blnLoading = True
                 If DeleteHKLMRunOnceMainKey(strName) = False Then btnRefresh_Click(sender, e)
                 blnLoading = True
                 GetHKLMRunOnceList()
                 blnLoading = False
 
             Case List.HKLMRunOnceEx
-                blnLoading = True
                 If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                blnLoading = True
                 If DeleteHKLMRunOnceExMainKey(strName) = False Then btnRefresh_Click(sender, e)
                 blnLoading = True
                 GetHKLMRunOnceExList()
@@ -778,8 +781,8 @@ L0:
 
 
             Case List.HKLMRunServices
-                blnLoading = True
                 If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                blnLoading = True
                 If DeleteHKLMRunServicesMainKey(strName) = False Then btnRefresh_Click(sender, e)
                 blnLoading = True
                 GetHKLMRunServicesList()
@@ -787,16 +790,16 @@ L0:
 
 
             Case List.HKLMRunServicesOnce
-                blnLoading = True
                 If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                blnLoading = True
                 If DeleteHKLMRunServicesOnceMainKey(strName) = False Then btnRefresh_Click(sender, e)
                 blnLoading = True
                 GetHKLMRunServicesOnceList()
                 blnLoading = False
 
             Case List.StartUpAll
-                blnLoading = True
                 If blnHKLMRight = False Then MsgBox(LANG_ERR_ADMINRIGHT, MsgBoxStyle.Critical, "StartUp List") : Exit Sub
+                blnLoading = True
                 If DeleteStartUpAllMainKey(strName) = False Then btnRefresh_Click(sender, e)
                 blnLoading = True
                 GetStartUpAllList()

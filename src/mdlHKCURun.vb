@@ -11,6 +11,7 @@ Module mdlHKCURun
         Dim Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", False)
         Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", False)
         Dim Txt As String
+        Dim LiveCount As Integer
         Dim Names(Key.ValueCount) As String
         Names = Key.GetValueNames()
         Dim NamesDeleted(KeyDeleted.ValueCount) As String
@@ -28,14 +29,16 @@ Module mdlHKCURun
             Txt = CStr(Key.GetValue(frmMain.lstView.Items(i).Text))
             frmMain.lstView.Items(i).SubItems(1).Text = Txt
         Next
+        ' The rows added above, none when the live key is missing.
+        LiveCount = frmMain.lstView.Items.Count
         For i = 0 To KeyDeleted.ValueCount
             frmMain.lstView.Items.Add(NamesDeleted(i))
             ' Backup entries follow the live ones, so their index is offset by the live count.
             ' With 3 live values, the first backup entry sits at index 3.
-            frmMain.lstView.Items(Key.ValueCount + i).Checked = False
-            frmMain.lstView.Items(Key.ValueCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
-            Txt = CStr(KeyDeleted.GetValue(frmMain.lstView.Items(Key.ValueCount + i).Text))
-            frmMain.lstView.Items(Key.ValueCount + i).SubItems(1).Text = Txt
+            frmMain.lstView.Items(LiveCount + i).Checked = False
+            frmMain.lstView.Items(LiveCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
+            Txt = CStr(KeyDeleted.GetValue(frmMain.lstView.Items(LiveCount + i).Text))
+            frmMain.lstView.Items(LiveCount + i).SubItems(1).Text = Txt
         Next
         frmMain.lstView.Sorting = SortOrder.Ascending
     End Sub
@@ -50,7 +53,7 @@ Module mdlHKCURun
         Key.CreateSubKey("Run")
         Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
         Key.SetValue(Name, Path)
-        If Key.GetValue(Name) = Path Then
+        If Key IsNot Nothing AndAlso Key.GetValue(Name) = Path Then
             CreateHKCURunKey = True
             Exit Function
         Else

@@ -11,6 +11,7 @@ Module mdlHKCURunOnce
         Dim Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", False)
         Dim KeyDeleted = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", False)
         Dim Txt As String
+        Dim LiveCount As Integer
         Dim Names(Key.ValueCount) As String
         Names = Key.GetValueNames()
         Dim NamesDeleted(KeyDeleted.ValueCount) As String
@@ -28,14 +29,16 @@ Module mdlHKCURunOnce
             Txt = CStr(Key.GetValue(frmMain.lstView.Items(i).Text))
             frmMain.lstView.Items(i).SubItems(1).Text = Txt
         Next
+        ' The rows added above, none when the live key is missing.
+        LiveCount = frmMain.lstView.Items.Count
         For i = 0 To KeyDeleted.ValueCount
             frmMain.lstView.Items.Add(NamesDeleted(i))
             ' Unchecked backup rows come after the checked live rows, so their index is the live
             ' count plus i. With 2 live values, backup entry 0 is at index 2.
-            frmMain.lstView.Items(Key.ValueCount + i).Checked = False
-            frmMain.lstView.Items(Key.ValueCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
-            Txt = CStr(KeyDeleted.GetValue(frmMain.lstView.Items(Key.ValueCount + i).Text))
-            frmMain.lstView.Items(Key.ValueCount + i).SubItems(1).Text = Txt
+            frmMain.lstView.Items(LiveCount + i).Checked = False
+            frmMain.lstView.Items(LiveCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
+            Txt = CStr(KeyDeleted.GetValue(frmMain.lstView.Items(LiveCount + i).Text))
+            frmMain.lstView.Items(LiveCount + i).SubItems(1).Text = Txt
         Next
         frmMain.lstView.Sorting = SortOrder.Ascending
     End Sub
@@ -50,7 +53,7 @@ Module mdlHKCURunOnce
         Key.CreateSubKey("RunOnce")
         Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", True)
         Key.SetValue(Name, Path)
-        If Key.GetValue(Name) = Path Then
+        If Key IsNot Nothing AndAlso Key.GetValue(Name) = Path Then
             CreateHKCURunOnceKey = True
             Exit Function
         Else

@@ -11,6 +11,7 @@ Module mdlHKLMRun
         Dim Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", False)
         Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", False)
         Dim Txt As String
+        Dim LiveCount As Integer
         Dim Names(Key.ValueCount) As String
         Names = Key.GetValueNames()
         Dim NamesDeleted(KeyDeleted.ValueCount) As String
@@ -28,14 +29,16 @@ Module mdlHKLMRun
             Txt = CStr(Key.GetValue(frmMain.lstView.Items(i).Text))
             frmMain.lstView.Items(i).SubItems(1).Text = Txt
         Next
+        ' The rows added above, none when the live key is missing.
+        LiveCount = frmMain.lstView.Items.Count
         For i = 0 To KeyDeleted.ValueCount
             frmMain.lstView.Items.Add(NamesDeleted(i))
             ' Backup rows are placed after all live rows, so the index is offset by the live
             ' count. With 4 live values, backup entry 1 is at index 5.
-            frmMain.lstView.Items(Key.ValueCount + i).Checked = False
-            frmMain.lstView.Items(Key.ValueCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
-            Txt = CStr(KeyDeleted.GetValue(frmMain.lstView.Items(Key.ValueCount + i).Text))
-            frmMain.lstView.Items(Key.ValueCount + i).SubItems(1).Text = Txt
+            frmMain.lstView.Items(LiveCount + i).Checked = False
+            frmMain.lstView.Items(LiveCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
+            Txt = CStr(KeyDeleted.GetValue(frmMain.lstView.Items(LiveCount + i).Text))
+            frmMain.lstView.Items(LiveCount + i).SubItems(1).Text = Txt
         Next
         frmMain.lstView.Sorting = SortOrder.Ascending
     End Sub
@@ -49,7 +52,7 @@ Module mdlHKLMRun
         Key.CreateSubKey("Run")
         Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
         Key.SetValue(Name, Path)
-        If Key.GetValue(Name) = Path Then
+        If Key IsNot Nothing AndAlso Key.GetValue(Name) = Path Then
             CreateHKLMRunKey = True
             Exit Function
         Else
@@ -65,13 +68,14 @@ Module mdlHKLMRun
         Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\Run", True)
 
         Dim Path As String = Key.GetValue(Name)
+        ' The value is copied to the backup before it is removed from Run, so a failure in
+        ' between leaves it in both keys rather than in neither. A deleted value returns Nothing,
+        ' which VB compares equal to "". If it still reads non-empty, execution falls into Error1
+        ' and returns False.
+        KeyDeleted.SetValue(Name, Path)
         Key.DeleteValue(Name)
-        ' The value is removed from Run first and copied to the backup only once it reads back
-        ' empty. A deleted value returns Nothing, which VB compares equal to "". If it still reads
-        ' non-empty, execution falls into Error1 and returns False.
         If Key.GetValue(Name) <> "" Then
         Else
-            KeyDeleted.SetValue(Name, Path)
             Return True
         End If
 Error1:

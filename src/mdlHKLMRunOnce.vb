@@ -11,6 +11,7 @@ Module mdlHKLMRunOnce
         Dim Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", False)
         Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", False)
         Dim Txt As String
+        Dim LiveCount As Integer
         Dim Names(Key.ValueCount) As String
         Names = Key.GetValueNames()
         Dim NamesDeleted(KeyDeleted.ValueCount) As String
@@ -28,14 +29,16 @@ Module mdlHKLMRunOnce
             Txt = CStr(Key.GetValue(frmMain.lstView.Items(i).Text))
             frmMain.lstView.Items(i).SubItems(1).Text = Txt
         Next
+        ' The rows added above, none when the live key is missing.
+        LiveCount = frmMain.lstView.Items.Count
         For i = 0 To KeyDeleted.ValueCount
             frmMain.lstView.Items.Add(NamesDeleted(i))
             ' Backup rows follow the live rows, so their index is the live count plus i. With 1
             ' live value, backup entry 0 is at index 1.
-            frmMain.lstView.Items(Key.ValueCount + i).Checked = False
-            frmMain.lstView.Items(Key.ValueCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
-            Txt = CStr(KeyDeleted.GetValue(frmMain.lstView.Items(Key.ValueCount + i).Text))
-            frmMain.lstView.Items(Key.ValueCount + i).SubItems(1).Text = Txt
+            frmMain.lstView.Items(LiveCount + i).Checked = False
+            frmMain.lstView.Items(LiveCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
+            Txt = CStr(KeyDeleted.GetValue(frmMain.lstView.Items(LiveCount + i).Text))
+            frmMain.lstView.Items(LiveCount + i).SubItems(1).Text = Txt
         Next
         frmMain.lstView.Sorting = SortOrder.Ascending
     End Sub
@@ -50,7 +53,7 @@ Module mdlHKLMRunOnce
         Key.CreateSubKey("RunOnce")
         Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", True)
         Key.SetValue(Name, Path)
-        If Key.GetValue(Name) = Path Then
+        If Key IsNot Nothing AndAlso Key.GetValue(Name) = Path Then
             CreateHKLMRunOnceKey = True
             Exit Function
         Else
@@ -66,13 +69,13 @@ Module mdlHKLMRunOnce
         Dim KeyDeleted = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunOnce", True)
 
         Dim Path As String = Key.GetValue(Name)
+        ' The backup copy is written before the deletion from RunOnce, so a failure in between
+        ' duplicates the entry rather than losing it. VB treats the Nothing from a deleted value as
+        ' equal to "". A non-empty read-back falls through to Error1 and returns False.
+        KeyDeleted.SetValue(Name, Path)
         Key.DeleteValue(Name)
-        ' Deletion from RunOnce comes first, and the backup copy is written only when the value
-        ' reads back empty. VB treats the Nothing from a deleted value as equal to "". A non-empty
-        ' read-back falls through to Error1 and returns False.
         If Key.GetValue(Name) <> "" Then
         Else
-            KeyDeleted.SetValue(Name, Path)
             Return True
         End If
 Error1:

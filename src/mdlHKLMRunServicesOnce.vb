@@ -9,6 +9,7 @@ Module mdlHKLMRunServicesOnce
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServicesOnce", False)
         Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServicesOnce", False)
         Dim Path As String
+        Dim LiveCount As Integer
         Dim Sub1(Registry.ValueCount) As String
         Sub1 = Registry.GetValueNames
         Dim Sub2(RegistryDeleted.ValueCount) As String
@@ -18,7 +19,7 @@ Module mdlHKLMRunServicesOnce
         'Update ListView
         frmMain.lstView.Clear() 'Clear listview
         ' Sorting stays off while filling so each new item lands at the end and the indexes a and
-        ' Registry.ValueCount + b address the item just added.
+        ' LiveCount + b address the item just added.
         frmMain.lstView.Sorting = SortOrder.None 'Set sorting order
         'Add listview columns
         frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSNAME, SizeName, HorizontalAlignment.Left)
@@ -32,14 +33,16 @@ Module mdlHKLMRunServicesOnce
             Path = Registry.GetValue(frmMain.lstView.Items.Item(a).Text)
             frmMain.lstView.Items.Item(a).SubItems(1).Text = Path
         Next
+        ' The rows added above, none when the live key is missing.
+        LiveCount = frmMain.lstView.Items.Count
         For b = 0 To RegistryDeleted.ValueCount
             frmMain.lstView.Items.Add(Sub2(b))
             ' Held entries come after the live ones, so their index is offset by the live value
             ' count.
-            frmMain.lstView.Items.Item(Registry.ValueCount + b).Checked = False
-            frmMain.lstView.Items.Item(Registry.ValueCount + b).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
-            Path = RegistryDeleted.GetValue(frmMain.lstView.Items.Item(Registry.ValueCount + b).Text)
-            frmMain.lstView.Items.Item(Registry.ValueCount + b).SubItems(1).Text = Path
+            frmMain.lstView.Items.Item(LiveCount + b).Checked = False
+            frmMain.lstView.Items.Item(LiveCount + b).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
+            Path = RegistryDeleted.GetValue(frmMain.lstView.Items.Item(LiveCount + b).Text)
+            frmMain.lstView.Items.Item(LiveCount + b).SubItems(1).Text = Path
         Next
         ' Sorting is switched on only after both loops so the finished list is reordered by name
         ' once.
@@ -61,7 +64,7 @@ Module mdlHKLMRunServicesOnce
         Registry.SetValue(Name, Path)
         ' Errors above are skipped rather than raised, so success is judged by reading the value
         ' back.
-        If Registry.GetValue(Name) = Path Then
+        If Registry IsNot Nothing AndAlso Registry.GetValue(Name) = Path Then
             CreateHKLMRunServicesOnceKey = True
             Exit Function
         Else
@@ -78,14 +81,15 @@ Module mdlHKLMRunServicesOnce
         Dim Registry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunServicesOnce", True)
         Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServicesOnce", True)
         Dim Path As String
-        ' The path is read before deletion because it is needed afterwards for the copy.
+        ' The copy is made before the deletion, so a failure in between leaves the entry in both
+        ' places rather than in neither.
         Path = Registry.GetValue(Name)
+        RegistryDeleted.SetValue(Name, Path)
         ' After this the value reads back as Nothing, which VB compares equal to an empty string
         ' in the check below.
         Registry.DeleteValue(Name)
         'If value deleted
         If Registry.GetValue(Name) = "" Then
-            RegistryDeleted.SetValue(Name, Path)
             DeleteHKLMRunServicesOnceKey = True
             Exit Function
         End If

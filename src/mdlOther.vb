@@ -97,6 +97,7 @@ Module mdlOther
         ' Stays True for the whole move and both list reloads. It is cleared only at the two
         ' exits.
         blnLoading = True
+        Dim blnCreating As Boolean
         ' The source entry is removed before the target is written, so during the move the entry
         ' exists in neither place. A failed create relies on Finish to write it back to Input.
         Select Case Input
@@ -159,6 +160,7 @@ Module mdlOther
         End Select
         ' Each Create...Key returning False sends control to the rollback. Nothing after this
         ' point runs in that case.
+        blnCreating = True
         Select Case Output
             Case List.HKCURun
                 If CreateHKCURunKey(Name, Path) = False Then GoTo Finish
@@ -303,7 +305,10 @@ Finish:
         ' raises. Their results are not checked.
         On Error Resume Next
         blnLoading = True
-        ' Removes whatever may have been written to Output for this name.
+        ' Removes whatever may have been written to Output for this name. Nothing was written
+        ' there when the delete from Input failed, so an entry of that name already in Output is
+        ' left alone.
+        If Not blnCreating Then GoTo RestoreInput
         Select Case Output
             Case List.HKCURun
                 DeleteHKCURunKey(Name)
@@ -333,6 +338,7 @@ Finish:
                 DeleteStartUpUserKey(Name, Path)
                 DeleteStartUpUserMainKey(Name)
         End Select
+RestoreInput:
         ' Writes the entry back to Input with its original Path.
         Select Case Input
             Case List.HKCURun

@@ -5,6 +5,7 @@
 Public Class RegistryListTests
     Const Run As String = CurrentVersion & "\Run"
     Const Deleted As String = SettingsKey & "\Deleted\Registry\Run"
+    ReadOnly AllUsersLinks As New Dictionary(Of String, String) From {{"Run", "lblRegistryAllRun"}, {"RunOnce", "lblRegistryAllRunOnce"}, {"RunOnceEx", "lblRegistryAllRunOnceEx"}, {"RunServices", "lblRegistryAllRunServices"}, {"RunServicesOnce", "lblRegistryAllRunServiceOce"}}
 
     Private Function StartWithUserRun() As frmMain
         Seed("HKCURun")
@@ -27,6 +28,15 @@ Public Class RegistryListTests
         Assert.Null(Value(Registry.CurrentUser, Run, "Alpha"))
         Assert.Equal("/bin/alpha -a", Value(Registry.CurrentUser, Deleted, "Alpha"))
         Assert.Equal("/bin/gamma -g", Value(Registry.CurrentUser, Deleted, "Gamma"))
+
+        For Each Live In AllUsersLinks.Keys
+            Values(Registry.LocalMachine, CurrentVersion & "\" & Live, "Delta", "/bin/delta")
+            Registry.LocalMachine.DeleteSubKey(SettingsKey & "\Deleted\Registry\" & Live)
+            Handler(Main, AllUsersLinks(Live) & "_LinkClicked")
+            SelectRow(Main, "Delta")
+            Handler(Main, "btnRemove_Click", EventArgs.Empty)
+            Assert.Equal("/bin/delta", Value(Registry.LocalMachine, CurrentVersion & "\" & Live, "Delta"))
+        Next
     End Sub
 
     <Fact>
@@ -50,6 +60,10 @@ Public Class RegistryListTests
     Public Sub DeleteFromListForgetsTheDisabledEntry()
         Dim Main = StartWithUserRun()
         SelectRow(Main, "Gamma")
+        SelectRow(Main, "")
+        Handler(Main, "mnuDelete_Click", EventArgs.Empty)
+        Assert.Equal("/bin/gamma -g", Value(Registry.CurrentUser, Deleted, "Gamma"))
+        SelectRow(Main, "Gamma")
         Handler(Main, "mnuDelete_Click", EventArgs.Empty)
         Assert.Null(Value(Registry.CurrentUser, Deleted, "Gamma"))
         Assert.Null(Value(Registry.CurrentUser, Run, "Gamma"))
@@ -69,6 +83,37 @@ Public Class RegistryListTests
         Assert.True(Main.lblRegistryAllRunOnce.LinkVisited)
         Assert.Equal("/bin/alpha -a", Row(Main, "Alpha").SubItems(1).Text)
         Assert.Equal("/bin/beta", Value(Registry.CurrentUser, Run, "Beta"))
+
+        Handler(Main, "lblRegistryUserRun_LinkClicked")
+        Registry.LocalMachine.DeleteSubKeyTree(CurrentVersion)
+        For Each Live In AllUsersLinks.Keys
+            SelectRow(Main, "Beta")
+            Handler(Main, "mnuSendToHKLM" & Live & "_Click", EventArgs.Empty)
+            Assert.Equal("/bin/beta", Value(Registry.CurrentUser, Run, "Beta"))
+        Next
+
+        Values(Registry.LocalMachine, CurrentVersion & "\RunOnce", "Beta", "/bin/other")
+        Registry.CurrentUser.DeleteSubKey(Deleted)
+        SelectRow(Main, "Beta")
+        Handler(Main, "mnuSendToHKLMRunOnce_Click", EventArgs.Empty)
+        Assert.Equal("/bin/beta", Value(Registry.CurrentUser, Run, "Beta"))
+        Assert.Equal("/bin/other", Value(Registry.LocalMachine, CurrentVersion & "\RunOnce", "Beta"))
+    End Sub
+
+    <Fact>
+    Public Sub HeldEntriesShowTheirPathWhereTheLiveKeyIsMissing()
+        Seed("HKCURun")
+        For Each Live In {"Run", "RunOnce"}
+            Values(Registry.CurrentUser, SettingsKey & "\Deleted\Registry\" & Live, "Held", "/bin/held")
+        Next
+        For Each Live In AllUsersLinks.Keys
+            Values(Registry.LocalMachine, SettingsKey & "\Deleted\Registry\" & Live, "Held", "/bin/held")
+        Next
+        Dim Main = StartMain()
+        For Each Link In AllUsersLinks.Values.Concat({"lblRegistryUserRun", "lblRegistryUserRunOnce"})
+            Handler(Main, Link & "_LinkClicked")
+            Assert.Equal("/bin/held", Row(Main, "Held").SubItems(1).Text)
+        Next
     End Sub
 
     <Fact>

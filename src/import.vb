@@ -51,6 +51,9 @@ Module mdlStartUpAll
             End If
             R = Dir()
         Next
+        ' Dir skips hidden files that the count includes, so the disabled rows start after the
+        ' rows actually added.
+        intFileCount = frmMain.lstView.Items.Count
         ' Disabled entries are kept as registry values, with the display name as the value name
         ' and the target as its data, and they are listed unchecked.
         Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
@@ -178,6 +181,7 @@ Module mdlStartUpUser
             End If
             R = Dir()
         Next
+        intFileCount = frmMain.lstView.Items.Count
         Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim s(ActiveTaskRegistry.ValueCount) As String
         s = ActiveTaskRegistry.GetValueNames

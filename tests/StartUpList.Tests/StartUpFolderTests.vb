@@ -45,6 +45,7 @@ Public Class StartUpFolderTests
         Link(AllFolder, "Player", "/usr/bin/player", "--quiet")
         Link(AllFolder, "Mixer", "/usr/bin/mixer", "")
         File.WriteAllText(Path.Combine(AllFolder, "notes.txt"), "")
+        File.WriteAllText(Path.Combine(AllFolder, ".hidden"), "")
         Values(Registry.LocalMachine, Deleted, "Clock", "/usr/bin/clock -s")
         Handler(Main, "lblStartUpAll_LinkClicked")
         Assert.Equal(List.StartUpAll, StartUp)

@@ -125,8 +125,7 @@ Public Class frmEdit
         ' Filter entries come in description|pattern pairs: executables (.exe, .com, .bat), then
         ' all files.
         OpenFileDialog.Filter = LANG_EDIT_FILTEREXE + "|*.exe;*.com;*.bat|" + LANG_EDIT_FILTERALL + "|*.*"
-        ' The dialog result is not checked, so txtPath takes whatever FileName holds afterwards.
-        OpenFileDialog.ShowDialog()
-        txtPath.Text = OpenFileDialog.FileName
+        ' txtPath takes the chosen file only when the dialog ends with OK.
+        If OpenFileDialog.ShowDialog() = DialogResult.OK Then txtPath.Text = OpenFileDialog.FileName
     End Sub
 End Class

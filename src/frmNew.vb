@@ -123,9 +123,7 @@ Public Class frmNew
         ' Entries alternate description and pattern. The first pattern joins three extensions with
         ' semicolons.
         OpenFileDialog.Filter = LANG_NEW_FILTEREXE & "|*.exe;*.com;*.bat|" & LANG_NEW_FILTERALL & "|*.*"
-        ' The result of ShowDialog is ignored, so cancelling still copies FileName into the box
-        ' and replaces any typed path.
-        OpenFileDialog.ShowDialog()
-        txtPath.Text = OpenFileDialog.FileName()
+        ' Only a file chosen with OK replaces the path; cancelling keeps what was typed.
+        If OpenFileDialog.ShowDialog() = DialogResult.OK Then txtPath.Text = OpenFileDialog.FileName()
     End Sub
 End Class

@@ -41,9 +41,9 @@ Module mdlOther
         Dim pos As Integer
         On Error Resume Next
         Do
-            ' Each search starts one past the last quote removed, so the string is scanned left to
-            ' right in a single pass.
-            pos = InStr(pos + 1, CommandLine, Chr(34), vbTextCompare)
+            ' The search restarts at 1 each time, so a quote that moves into the place of the one
+            ' just removed is still found.
+            pos = InStr(1, CommandLine, Chr(34), vbTextCompare)
             ' When no quote is left, pos is 0 and Left gets a length of -1, which raises. Resume
             ' Next skips this assignment, so the string stays unchanged and the loop then ends on
             ' pos = 0.
@@ -53,8 +53,9 @@ Module mdlOther
         ConvertCommandLine = CommandLine
     End Function
     ''' <summary>
-    ''' Returns the executable part of a command line: everything up to the last dot plus three
-    ''' characters. Quotes are stripped first.
+    ''' Returns the executable part of a command line: everything up to the first dot whose three
+    ''' characters end the line or are followed by a space, plus those three. Quotes are stripped
+    ''' first.
     ''' </summary>
     Public Function GetCommandLineFileName(ByVal CommandLine As String) As String
         Dim intPosPoint As Integer, i As Integer
@@ -63,15 +64,15 @@ Module mdlOther
         ' Mid raises for a start of 0, so the first pass is skipped by Resume Next. The scan
         ' really starts at character 1.
         For i = 0 To Len(CommandLine)
-            ' Later matches overwrite earlier ones, so this ends at the last dot anywhere in the
-            ' line, arguments included.
-            If Mid(CommandLine, i, 1) = "." Then intPosPoint = i
+            ' Only the first such dot counts, so a dot in a folder name or in the arguments, as in
+            ' C:\Tools\app.exe /config my.cfg, does not move the cut.
+            If Mid(CommandLine, i, 1) = "." And intPosPoint = 0 And Trim(Mid(CommandLine, i + 4, 1)) = "" Then intPosPoint = i
         Next
-        ' With no dot the cut point is past the end, and Left returns the whole line as the file
-        ' name.
+        ' With no such dot the cut point is past the end, and Left returns the whole line as the
+        ' file name.
         If intPosPoint = 0 Then intPosPoint = Len(CommandLine)
-        ' Exactly three characters after the dot are kept. For C:\Tools\app.exe /min the last dot
-        ' is at 13, and Left(..., 16) gives C:\Tools\app.exe.
+        ' Exactly three characters after the dot are kept. For C:\Tools\app.exe /min the dot is
+        ' at 13, and Left(..., 16) gives C:\Tools\app.exe.
         GetCommandLineFileName = Left(CommandLine, intPosPoint + 3)
     End Function
     ''' <summary>

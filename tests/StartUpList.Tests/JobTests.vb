@@ -27,6 +27,8 @@ Public Class JobTests
         Assert.Null(Value(Registry.CurrentUser, Run, "Tool"))
 
         NewEntry.txtPath.Text = "/usr/bin/tool -q"
+        Handler(NewEntry, "btnBrowse_Click", EventArgs.Empty)
+        Assert.Equal("/usr/bin/tool -q", NewEntry.txtPath.Text)
         Handler(NewEntry, "btnOK_Click", EventArgs.Empty)
         Assert.Equal("/usr/bin/tool -q", Value(Registry.CurrentUser, Run, "Tool"))
         Assert.Equal("/usr/bin/tool -q", Row(Main, "Tool").SubItems(1).Text)
@@ -57,7 +59,7 @@ Public Class JobTests
     <Fact>
     Public Sub RunNowStartsTheCommandWithItsArguments()
         Dim Main = StartWithUserRun()
-        Dim Import = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim Import = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".reg")
         File.WriteAllLines(Import, {"REGEDIT4", "[HKEY_CURRENT_USER\SOFTWARE\RunNow]", """Done""=""Yes"""})
         Values(Registry.CurrentUser, Run, "Import", """" & Environment.GetEnvironmentVariable("windir") & "/regedit.exe"" /s " & Import)
         Handler(Main, "btnRefresh_Click", EventArgs.Empty)

@@ -104,7 +104,7 @@ Public Class frmSettings
                     RegistryKey.CreateSubKey("ShellFolder")
 
                     RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("CLSID\{D59F86C0-4FE2-4da8-B988-C967557F4A25}\ShellFolder", True)
-                    RegistryKey.SetValue("Attributes", "00000048", Microsoft.Win32.RegistryValueKind.DWord)
+                    RegistryKey.SetValue("Attributes", &H48, Microsoft.Win32.RegistryValueKind.DWord)
 
 
                     RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\ControlPanel\NameSpace", True)

@@ -218,6 +218,9 @@ Module mdlLanguage
         On Error Resume Next
         ' File number 1 is fixed, so no other code may hold file number 1 open while this runs.
         FileOpen(1, Language, OpenMode.Input)
+        ' A file that cannot be opened finds nothing. Under Resume Next the loop test below would
+        ' raise each time and run the body forever.
+        If Err.Number Then Return ""
         Dim buffer As String = ""
         Do While Not EOF(1)
             ' Input reads one comma- or line-delimited field, and surrounding quotes are removed.

@@ -24,7 +24,7 @@ Module mdlSettings
         If CheckUser() = False Then
             ' regedit /s imports DefaultSettings.reg without a prompt. That file must set Build to
             ' "3" under HKCU, or every start repeats this import and restart.
-            Process.Start(Environ("windir") & "\regedit.exe", "/s " & Chr(34) & My.Application.Info.DirectoryPath & "\DefaultSettings.reg" & Chr(34))
+            Process.Start(Environ("windir") & "\regedit.exe", "/s " & Chr(34) & My.Application.Info.DirectoryPath & "\DefaultSettings.reg" & Chr(34)).WaitForExit()
             ' A new instance reads the imported values from the start, and End then closes this
             ' one.
             Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, My.Application.Info.AssemblyName & ".exe"))
@@ -382,6 +382,8 @@ Module mdlSettings
         reg.CreateSubKey("RunOnce")
 
         '------------------ HKLM --------------------------'
+        ' Cleared first, so that an open refused for lack of rights leaves no HKCU key to create in.
+        reg = Nothing
         reg = Registry.LocalMachine.OpenSubKey("SOFTWARE", True)
         reg.CreateSubKey("© Ivanov Pyotr Sergeevich")
 
@@ -409,7 +411,7 @@ Module mdlSettings
         ' A Build of 3 or less, or none at all, passes without a prompt. A higher Build in HKLM
         ' asks the user, and answering No makes LoadSettings end the program.
         reg = Registry.LocalMachine.OpenSubKey("SOFTWARE\" & "© Ivanov Pyotr Sergeevich" & "\" & "StartUp List", False)
-        If Val(reg.GetValue("Build")) > 3 Then
+        If reg IsNot Nothing AndAlso Val(reg.GetValue("Build")) > 3 Then
             If MsgBox(LANG_ERR_VERSION, MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "StartUp List") = MsgBoxResult.Yes Then
                 CheckVersion = True
             Else : Return False

@@ -23,6 +23,11 @@ Public Class RuleTests
         Assert.Equal("One", CutStr(FindStr(Language, "errText"), "errText"))
         Assert.Equal("", FindStr(Language, "btnMissing"))
         Assert.Null(CutStr("", "btnMissing"))
+        Dim Missing As String = Nothing
+        Dim Reader As New Threading.Thread(Sub() Missing = FindStr(Language & ".missing", "btnEdit"))
+        Reader.Start()
+        If Not Reader.Join(10000) Then Reader.Abort()
+        Assert.Equal("", Missing)
     End Sub
 
     <Fact>
@@ -35,6 +40,9 @@ Public Class RuleTests
         Registry.CurrentUser.DeleteSubKeyTree(SettingsKey)
         Assert.False(CheckUser())
 
+        Registry.LocalMachine.DeleteSubKeyTree(SettingsKey)
+        Assert.True(CheckVersion())
+        Assert.Equal("", Messages)
         Values(Registry.LocalMachine, SettingsKey, "Build", "3")
         Assert.True(CheckVersion())
         Assert.Equal("", Messages)

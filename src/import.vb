@@ -60,7 +60,7 @@ Module mdlStartUpAll
         Dim s(ActiveTaskRegistry.ValueCount) As String
         s = ActiveTaskRegistry.GetValueNames
         i = 0
-        For i = 0 To ActiveTaskRegistry.ValueCount
+        For i = 0 To ActiveTaskRegistry.ValueCount - 1
             frmMain.lstView.Items.Add(s(i))
             frmMain.lstView.Items.Item(intFileCount + i).Checked = False
             frmMain.lstView.Items.Item(intFileCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
@@ -186,7 +186,7 @@ Module mdlStartUpUser
         Dim s(ActiveTaskRegistry.ValueCount) As String
         s = ActiveTaskRegistry.GetValueNames
         i = 0
-        For i = 0 To ActiveTaskRegistry.ValueCount
+        For i = 0 To ActiveTaskRegistry.ValueCount - 1
             frmMain.lstView.Items.Add(s(i))
             frmMain.lstView.Items.Item(intFileCount + i).Checked = False
             frmMain.lstView.Items.Item(intFileCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)

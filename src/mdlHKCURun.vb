@@ -22,7 +22,7 @@ Module mdlHKCURun
         frmMain.lstView.Sorting = SortOrder.None
         frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSNAME, SizeName, HorizontalAlignment.Left)
         frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSPATH, SizePath, HorizontalAlignment.Left)
-        For i = 0 To Key.ValueCount
+        For i = 0 To Key.ValueCount - 1
             frmMain.lstView.Items.Add(Names(i))
             frmMain.lstView.Items(i).Checked = True
             frmMain.lstView.Items(i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
@@ -31,7 +31,7 @@ Module mdlHKCURun
         Next
         ' The rows added above, none when the live key is missing.
         LiveCount = frmMain.lstView.Items.Count
-        For i = 0 To KeyDeleted.ValueCount
+        For i = 0 To KeyDeleted.ValueCount - 1
             frmMain.lstView.Items.Add(NamesDeleted(i))
             ' Backup entries follow the live ones, so their index is offset by the live count.
             ' With 3 live values, the first backup entry sits at index 3.

@@ -22,7 +22,7 @@ Module mdlHKLMRunOnce
         frmMain.lstView.Sorting = SortOrder.None
         frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSNAME, SizeName, HorizontalAlignment.Left)
         frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSPATH, SizePath, HorizontalAlignment.Left)
-        For i = 0 To Key.ValueCount
+        For i = 0 To Key.ValueCount - 1
             frmMain.lstView.Items.Add(Names(i))
             frmMain.lstView.Items(i).Checked = True
             frmMain.lstView.Items(i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
@@ -31,7 +31,7 @@ Module mdlHKLMRunOnce
         Next
         ' The rows added above, none when the live key is missing.
         LiveCount = frmMain.lstView.Items.Count
-        For i = 0 To KeyDeleted.ValueCount
+        For i = 0 To KeyDeleted.ValueCount - 1
             frmMain.lstView.Items.Add(NamesDeleted(i))
             ' Backup rows follow the live rows, so their index is the live count plus i. With 1
             ' live value, backup entry 0 is at index 1.

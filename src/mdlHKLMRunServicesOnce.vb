@@ -24,7 +24,7 @@ Module mdlHKLMRunServicesOnce
         'Add listview columns
         frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSNAME, SizeName, HorizontalAlignment.Left)
         frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSPATH, SizePath, HorizontalAlignment.Left)
-        For a = 0 To Registry.ValueCount 'Add data to listview
+        For a = 0 To Registry.ValueCount - 1 'Add data to listview
             'Add data to listview
             frmMain.lstView.Items.Add(Sub1(a))
             frmMain.lstView.Items.Item(a).Checked = True
@@ -35,7 +35,7 @@ Module mdlHKLMRunServicesOnce
         Next
         ' The rows added above, none when the live key is missing.
         LiveCount = frmMain.lstView.Items.Count
-        For b = 0 To RegistryDeleted.ValueCount
+        For b = 0 To RegistryDeleted.ValueCount - 1
             frmMain.lstView.Items.Add(Sub2(b))
             ' Held entries come after the live ones, so their index is offset by the live value
             ' count.

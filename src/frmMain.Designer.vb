@@ -58,7 +58,7 @@ Partial Class frmMain
         Me.lblRegistryAllRunOnce = New System.Windows.Forms.LinkLabel
         Me.lblRegistryAllRunOnceEx = New System.Windows.Forms.LinkLabel
         Me.lblRegistryAllRunServices = New System.Windows.Forms.LinkLabel
-        Me.lblRegistryAllRunServiceOce = New System.Windows.Forms.LinkLabel
+        Me.lblRegistryAllRunServicesOnce = New System.Windows.Forms.LinkLabel
         Me.lblRegistryUser = New System.Windows.Forms.Label
         Me.lblRegistryUserRun = New System.Windows.Forms.LinkLabel
         Me.lblRegistryUserRunOnce = New System.Windows.Forms.LinkLabel
@@ -389,14 +389,14 @@ Partial Class frmMain
         Me.lblRegistryAllRunServices.TabStop = True
         Me.lblRegistryAllRunServices.Text = "Run Services"
         '
-        'lblRegistryAllRunServiceOce
+        'lblRegistryAllRunServicesOnce
         '
-        Me.lblRegistryAllRunServiceOce.Location = New System.Drawing.Point(58, 200)
-        Me.lblRegistryAllRunServiceOce.Name = "lblRegistryAllRunServiceOce"
-        Me.lblRegistryAllRunServiceOce.Size = New System.Drawing.Size(123, 19)
-        Me.lblRegistryAllRunServiceOce.TabIndex = 16
-        Me.lblRegistryAllRunServiceOce.TabStop = True
-        Me.lblRegistryAllRunServiceOce.Text = "Run Services Once"
+        Me.lblRegistryAllRunServicesOnce.Location = New System.Drawing.Point(58, 200)
+        Me.lblRegistryAllRunServicesOnce.Name = "lblRegistryAllRunServicesOnce"
+        Me.lblRegistryAllRunServicesOnce.Size = New System.Drawing.Size(123, 19)
+        Me.lblRegistryAllRunServicesOnce.TabIndex = 16
+        Me.lblRegistryAllRunServicesOnce.TabStop = True
+        Me.lblRegistryAllRunServicesOnce.Text = "Run Services Once"
         '
         'lblRegistryUser
         '
@@ -490,7 +490,7 @@ Partial Class frmMain
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(806, 418)
         Me.Controls.Add(Me.PanelAboutSettings)
-        Me.Controls.Add(Me.lblRegistryAllRunServiceOce)
+        Me.Controls.Add(Me.lblRegistryAllRunServicesOnce)
         Me.Controls.Add(Me.Label)
         Me.Controls.Add(Me.lblRegistryAllRunOnceEx)
         Me.Controls.Add(Me.lblRegistry)
@@ -545,7 +545,7 @@ Partial Class frmMain
     Friend WithEvents lblRegistryAllRunOnce As System.Windows.Forms.LinkLabel
     Friend WithEvents lblRegistryAllRunOnceEx As System.Windows.Forms.LinkLabel
     Friend WithEvents lblRegistryAllRunServices As System.Windows.Forms.LinkLabel
-    Friend WithEvents lblRegistryAllRunServiceOce As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblRegistryAllRunServicesOnce As System.Windows.Forms.LinkLabel
     Friend WithEvents lblRegistryUser As System.Windows.Forms.Label
     Friend WithEvents lblRegistryUserRun As System.Windows.Forms.LinkLabel
     Friend WithEvents lblRegistryUserRunOnce As System.Windows.Forms.LinkLabel

@@ -105,7 +105,7 @@ Public Class frmMain
         Me.lblRegistryAllRunOnce.LinkVisited = False
         Me.lblRegistryAllRunOnceEx.LinkVisited = False
         Me.lblRegistryAllRunServices.LinkVisited = False
-        Me.lblRegistryAllRunServiceOce.LinkVisited = False
+        Me.lblRegistryAllRunServicesOnce.LinkVisited = False
         Me.lblRegistryUserRun.LinkVisited = False
         Me.lblRegistryUserRunOnce.LinkVisited = False
         Me.lblStartupUser.LinkVisited = False
@@ -124,7 +124,7 @@ Public Class frmMain
         Me.lblRegistryAllRunOnce.LinkVisited = True
         Me.lblRegistryAllRunOnceEx.LinkVisited = False
         Me.lblRegistryAllRunServices.LinkVisited = False
-        Me.lblRegistryAllRunServiceOce.LinkVisited = False
+        Me.lblRegistryAllRunServicesOnce.LinkVisited = False
         Me.lblRegistryUserRun.LinkVisited = False
         Me.lblRegistryUserRunOnce.LinkVisited = False
         Me.lblStartupUser.LinkVisited = False
@@ -143,7 +143,7 @@ Public Class frmMain
         Me.lblRegistryAllRunOnce.LinkVisited = False
         Me.lblRegistryAllRunOnceEx.LinkVisited = True
         Me.lblRegistryAllRunServices.LinkVisited = False
-        Me.lblRegistryAllRunServiceOce.LinkVisited = False
+        Me.lblRegistryAllRunServicesOnce.LinkVisited = False
         Me.lblRegistryUserRun.LinkVisited = False
         Me.lblRegistryUserRunOnce.LinkVisited = False
         Me.lblStartupUser.LinkVisited = False
@@ -162,7 +162,7 @@ Public Class frmMain
         Me.lblRegistryAllRunOnce.LinkVisited = False
         Me.lblRegistryAllRunOnceEx.LinkVisited = False
         Me.lblRegistryAllRunServices.LinkVisited = True
-        Me.lblRegistryAllRunServiceOce.LinkVisited = False
+        Me.lblRegistryAllRunServicesOnce.LinkVisited = False
         Me.lblRegistryUserRun.LinkVisited = False
         Me.lblRegistryUserRunOnce.LinkVisited = False
         Me.lblStartupUser.LinkVisited = False
@@ -171,7 +171,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub lblRegistryAllRunServiceOce_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblRegistryAllRunServiceOce.LinkClicked
+    Private Sub lblRegistryAllRunServicesOnce_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblRegistryAllRunServicesOnce.LinkClicked
 
         blnLoading = True
         GetHKLMRunServicesOnceList()
@@ -180,7 +180,7 @@ Public Class frmMain
         Me.lblRegistryAllRunOnce.LinkVisited = False
         Me.lblRegistryAllRunOnceEx.LinkVisited = False
         Me.lblRegistryAllRunServices.LinkVisited = False
-        Me.lblRegistryAllRunServiceOce.LinkVisited = True
+        Me.lblRegistryAllRunServicesOnce.LinkVisited = True
         Me.lblRegistryUserRun.LinkVisited = False
         Me.lblRegistryUserRunOnce.LinkVisited = False
         Me.lblStartupUser.LinkVisited = False
@@ -202,7 +202,7 @@ Public Class frmMain
         Me.lblRegistryAllRunOnce.LinkVisited = False
         Me.lblRegistryAllRunOnceEx.LinkVisited = False
         Me.lblRegistryAllRunServices.LinkVisited = False
-        Me.lblRegistryAllRunServiceOce.LinkVisited = False
+        Me.lblRegistryAllRunServicesOnce.LinkVisited = False
         Me.lblRegistryUserRun.LinkVisited = True
         Me.lblRegistryUserRunOnce.LinkVisited = False
         Me.lblStartupUser.LinkVisited = False
@@ -221,7 +221,7 @@ Public Class frmMain
         Me.lblRegistryAllRunOnce.LinkVisited = False
         Me.lblRegistryAllRunOnceEx.LinkVisited = False
         Me.lblRegistryAllRunServices.LinkVisited = False
-        Me.lblRegistryAllRunServiceOce.LinkVisited = False
+        Me.lblRegistryAllRunServicesOnce.LinkVisited = False
         Me.lblRegistryUserRun.LinkVisited = False
         Me.lblRegistryUserRunOnce.LinkVisited = True
         Me.lblStartupUser.LinkVisited = False
@@ -244,7 +244,7 @@ Public Class frmMain
         Me.lblRegistryAllRunOnce.LinkVisited = False
         Me.lblRegistryAllRunOnceEx.LinkVisited = False
         Me.lblRegistryAllRunServices.LinkVisited = False
-        Me.lblRegistryAllRunServiceOce.LinkVisited = False
+        Me.lblRegistryAllRunServicesOnce.LinkVisited = False
         Me.lblRegistryUserRun.LinkVisited = False
         Me.lblRegistryUserRunOnce.LinkVisited = False
         Me.lblStartupUser.LinkVisited = False
@@ -263,7 +263,7 @@ Public Class frmMain
         Me.lblRegistryAllRunOnce.LinkVisited = False
         Me.lblRegistryAllRunOnceEx.LinkVisited = False
         Me.lblRegistryAllRunServices.LinkVisited = False
-        Me.lblRegistryAllRunServiceOce.LinkVisited = False
+        Me.lblRegistryAllRunServicesOnce.LinkVisited = False
         Me.lblRegistryUserRun.LinkVisited = False
         Me.lblRegistryUserRunOnce.LinkVisited = False
         Me.lblStartupUser.LinkVisited = True

@@ -286,7 +286,7 @@ Module mdlLanguage
             .lblRegistryAllRunOnce.Text = LANG_MAIN_REGISTRYALLRUNONCE
             .lblRegistryAllRunOnceEx.Text = LANG_MAIN_REGISTRYALLRUNONCEEX
             .lblRegistryAllRunServices.Text = LANG_MAIN_REGISTRYALLRUNSERVICES
-            .lblRegistryAllRunServiceOce.Text = LANG_MAIN_REGISTRYALLRUNSERVICESONCE
+            .lblRegistryAllRunServicesOnce.Text = LANG_MAIN_REGISTRYALLRUNSERVICESONCE
             .lblRegistryUser.Text = LANG_MAIN_REGISTRYUSER
             .lblRegistryUserRun.Text = LANG_MAIN_REGISTRYUSERRUN
             .lblRegistryUserRunOnce.Text = LANG_MAIN_REGISTRYUSERRUNONCE

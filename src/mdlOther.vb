@@ -193,7 +193,7 @@ Module mdlOther
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = True
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -205,7 +205,7 @@ Module mdlOther
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = True
                 frmMain.lblStartupUser.LinkVisited = False
@@ -217,7 +217,7 @@ Module mdlOther
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -229,7 +229,7 @@ Module mdlOther
                 frmMain.lblRegistryAllRunOnce.LinkVisited = True
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -241,7 +241,7 @@ Module mdlOther
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = True
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -253,7 +253,7 @@ Module mdlOther
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = True
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -265,7 +265,7 @@ Module mdlOther
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = True
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = True
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -277,7 +277,7 @@ Module mdlOther
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -289,7 +289,7 @@ Module mdlOther
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = True
@@ -379,7 +379,7 @@ RestoreInput:
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = True
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -391,7 +391,7 @@ RestoreInput:
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = True
                 frmMain.lblStartupUser.LinkVisited = False
@@ -403,7 +403,7 @@ RestoreInput:
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -415,7 +415,7 @@ RestoreInput:
                 frmMain.lblRegistryAllRunOnce.LinkVisited = True
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -427,7 +427,7 @@ RestoreInput:
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = True
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -439,7 +439,7 @@ RestoreInput:
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = True
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -451,7 +451,7 @@ RestoreInput:
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = True
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = True
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -463,7 +463,7 @@ RestoreInput:
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = False
@@ -475,7 +475,7 @@ RestoreInput:
                 frmMain.lblRegistryAllRunOnce.LinkVisited = False
                 frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                 frmMain.lblRegistryAllRunServices.LinkVisited = False
-                frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                 frmMain.lblRegistryUserRun.LinkVisited = False
                 frmMain.lblRegistryUserRunOnce.LinkVisited = False
                 frmMain.lblStartupUser.LinkVisited = True

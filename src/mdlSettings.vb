@@ -78,7 +78,7 @@ Module mdlSettings
                     frmMain.lblRegistryAllRunOnce.LinkVisited = False
                     frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                     frmMain.lblRegistryAllRunServices.LinkVisited = False
-                    frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                    frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                     frmMain.lblRegistryUserRun.LinkVisited = False
                     frmMain.lblRegistryUserRunOnce.LinkVisited = False
                     frmMain.lblStartupUser.LinkVisited = False
@@ -91,7 +91,7 @@ Module mdlSettings
                     frmMain.lblRegistryAllRunOnce.LinkVisited = True
                     frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                     frmMain.lblRegistryAllRunServices.LinkVisited = False
-                    frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                    frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                     frmMain.lblRegistryUserRun.LinkVisited = False
                     frmMain.lblRegistryUserRunOnce.LinkVisited = False
                     frmMain.lblStartupUser.LinkVisited = False
@@ -104,7 +104,7 @@ Module mdlSettings
                     frmMain.lblRegistryAllRunOnce.LinkVisited = False
                     frmMain.lblRegistryAllRunOnceEx.LinkVisited = True
                     frmMain.lblRegistryAllRunServices.LinkVisited = False
-                    frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                    frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                     frmMain.lblRegistryUserRun.LinkVisited = False
                     frmMain.lblRegistryUserRunOnce.LinkVisited = False
                     frmMain.lblStartupUser.LinkVisited = False
@@ -118,7 +118,7 @@ Module mdlSettings
                     frmMain.lblRegistryAllRunOnce.LinkVisited = False
                     frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                     frmMain.lblRegistryAllRunServices.LinkVisited = True
-                    frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                    frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                     frmMain.lblRegistryUserRun.LinkVisited = False
                     frmMain.lblRegistryUserRunOnce.LinkVisited = False
                     frmMain.lblStartupUser.LinkVisited = False
@@ -131,7 +131,7 @@ Module mdlSettings
                     frmMain.lblRegistryAllRunOnce.LinkVisited = False
                     frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                     frmMain.lblRegistryAllRunServices.LinkVisited = False
-                    frmMain.lblRegistryAllRunServiceOce.LinkVisited = True
+                    frmMain.lblRegistryAllRunServicesOnce.LinkVisited = True
                     frmMain.lblRegistryUserRun.LinkVisited = False
                     frmMain.lblRegistryUserRunOnce.LinkVisited = False
                     frmMain.lblStartupUser.LinkVisited = False
@@ -144,7 +144,7 @@ Module mdlSettings
                     frmMain.lblRegistryAllRunOnce.LinkVisited = False
                     frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                     frmMain.lblRegistryAllRunServices.LinkVisited = False
-                    frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                    frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                     frmMain.lblRegistryUserRun.LinkVisited = True
                     frmMain.lblRegistryUserRunOnce.LinkVisited = False
                     frmMain.lblStartupUser.LinkVisited = False
@@ -157,7 +157,7 @@ Module mdlSettings
                     frmMain.lblRegistryAllRunOnce.LinkVisited = False
                     frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                     frmMain.lblRegistryAllRunServices.LinkVisited = False
-                    frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                    frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                     frmMain.lblRegistryUserRun.LinkVisited = False
                     frmMain.lblRegistryUserRunOnce.LinkVisited = True
                     frmMain.lblStartupUser.LinkVisited = False
@@ -170,7 +170,7 @@ Module mdlSettings
                     frmMain.lblRegistryAllRunOnce.LinkVisited = False
                     frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                     frmMain.lblRegistryAllRunServices.LinkVisited = False
-                    frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                    frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                     frmMain.lblRegistryUserRun.LinkVisited = False
                     frmMain.lblRegistryUserRunOnce.LinkVisited = False
                     frmMain.lblStartupUser.LinkVisited = False
@@ -183,7 +183,7 @@ Module mdlSettings
                     frmMain.lblRegistryAllRunOnce.LinkVisited = False
                     frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
                     frmMain.lblRegistryAllRunServices.LinkVisited = False
-                    frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+                    frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
                     frmMain.lblRegistryUserRun.LinkVisited = False
                     frmMain.lblRegistryUserRunOnce.LinkVisited = False
                     frmMain.lblStartupUser.LinkVisited = True
@@ -207,7 +207,7 @@ Module mdlSettings
             frmMain.lblRegistryAllRunOnce.LinkVisited = False
             frmMain.lblRegistryAllRunOnceEx.LinkVisited = False
             frmMain.lblRegistryAllRunServices.LinkVisited = False
-            frmMain.lblRegistryAllRunServiceOce.LinkVisited = False
+            frmMain.lblRegistryAllRunServicesOnce.LinkVisited = False
             frmMain.lblRegistryUserRun.LinkVisited = False
             frmMain.lblRegistryUserRunOnce.LinkVisited = False
             frmMain.lblStartupUser.LinkVisited = False

@@ -5,7 +5,7 @@
 Public Class RegistryListTests
     Const Run As String = CurrentVersion & "\Run"
     Const Deleted As String = SettingsKey & "\Deleted\Registry\Run"
-    ReadOnly AllUsersLinks As New Dictionary(Of String, String) From {{"Run", "lblRegistryAllRun"}, {"RunOnce", "lblRegistryAllRunOnce"}, {"RunOnceEx", "lblRegistryAllRunOnceEx"}, {"RunServices", "lblRegistryAllRunServices"}, {"RunServicesOnce", "lblRegistryAllRunServiceOce"}}
+    ReadOnly AllUsersLinks As New Dictionary(Of String, String) From {{"Run", "lblRegistryAllRun"}, {"RunOnce", "lblRegistryAllRunOnce"}, {"RunOnceEx", "lblRegistryAllRunOnceEx"}, {"RunServices", "lblRegistryAllRunServices"}, {"RunServicesOnce", "lblRegistryAllRunServicesOnce"}}
 
     Private Function StartWithUserRun() As frmMain
         Seed("HKCURun")

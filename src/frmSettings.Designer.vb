@@ -30,13 +30,13 @@ Partial Class frmSettings
         Me.grpButtonSize = New System.Windows.Forms.GroupBox()
         Me.nupButton = New System.Windows.Forms.NumericUpDown()
         Me.grpImageSize = New System.Windows.Forms.GroupBox()
-        Me.nupButtonImage1 = New System.Windows.Forms.NumericUpDown()
+        Me.nupButtonImageWidth = New System.Windows.Forms.NumericUpDown()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.nupButtonImage2 = New System.Windows.Forms.NumericUpDown()
+        Me.nupButtonImageHeight = New System.Windows.Forms.NumericUpDown()
         Me.grpSize = New System.Windows.Forms.GroupBox()
-        Me.nup1 = New System.Windows.Forms.NumericUpDown()
+        Me.nupMenuIconWidth = New System.Windows.Forms.NumericUpDown()
         Me.lblX = New System.Windows.Forms.Label()
-        Me.nup2 = New System.Windows.Forms.NumericUpDown()
+        Me.nupMenuIconHeight = New System.Windows.Forms.NumericUpDown()
         Me.chkMenuImage = New System.Windows.Forms.CheckBox()
         Me.grpOther = New System.Windows.Forms.GroupBox()
         Me.chkIconCPL = New System.Windows.Forms.CheckBox()
@@ -49,11 +49,11 @@ Partial Class frmSettings
         Me.grpButtonSize.SuspendLayout()
         CType(Me.nupButton, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpImageSize.SuspendLayout()
-        CType(Me.nupButtonImage1, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nupButtonImage2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nupButtonImageWidth, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nupButtonImageHeight, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpSize.SuspendLayout()
-        CType(Me.nup1, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nup2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nupMenuIconWidth, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nupMenuIconHeight, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpOther.SuspendLayout()
         Me.grpLanguage.SuspendLayout()
         Me.SuspendLayout()
@@ -162,9 +162,9 @@ Partial Class frmSettings
         '
         'grpImageSize
         '
-        Me.grpImageSize.Controls.Add(Me.nupButtonImage1)
+        Me.grpImageSize.Controls.Add(Me.nupButtonImageWidth)
         Me.grpImageSize.Controls.Add(Me.Label1)
-        Me.grpImageSize.Controls.Add(Me.nupButtonImage2)
+        Me.grpImageSize.Controls.Add(Me.nupButtonImageHeight)
         Me.grpImageSize.Location = New System.Drawing.Point(199, 121)
         Me.grpImageSize.Name = "grpImageSize"
         Me.grpImageSize.Size = New System.Drawing.Size(187, 49)
@@ -172,14 +172,14 @@ Partial Class frmSettings
         Me.grpImageSize.TabStop = False
         Me.grpImageSize.Text = "Size image in button:"
         '
-        'nupButtonImage1
+        'nupButtonImageWidth
         '
-        Me.nupButtonImage1.Location = New System.Drawing.Point(41, 20)
-        Me.nupButtonImage1.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
-        Me.nupButtonImage1.Name = "nupButtonImage1"
-        Me.nupButtonImage1.Size = New System.Drawing.Size(42, 21)
-        Me.nupButtonImage1.TabIndex = 13
-        Me.nupButtonImage1.Value = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.nupButtonImageWidth.Location = New System.Drawing.Point(41, 20)
+        Me.nupButtonImageWidth.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.nupButtonImageWidth.Name = "nupButtonImageWidth"
+        Me.nupButtonImageWidth.Size = New System.Drawing.Size(42, 21)
+        Me.nupButtonImageWidth.TabIndex = 13
+        Me.nupButtonImageWidth.Value = New Decimal(New Integer() {5, 0, 0, 0})
         '
         'Label1
         '
@@ -190,20 +190,20 @@ Partial Class frmSettings
         Me.Label1.TabIndex = 12
         Me.Label1.Text = "x"
         '
-        'nupButtonImage2
+        'nupButtonImageHeight
         '
-        Me.nupButtonImage2.Location = New System.Drawing.Point(108, 20)
-        Me.nupButtonImage2.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
-        Me.nupButtonImage2.Name = "nupButtonImage2"
-        Me.nupButtonImage2.Size = New System.Drawing.Size(38, 21)
-        Me.nupButtonImage2.TabIndex = 14
-        Me.nupButtonImage2.Value = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.nupButtonImageHeight.Location = New System.Drawing.Point(108, 20)
+        Me.nupButtonImageHeight.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.nupButtonImageHeight.Name = "nupButtonImageHeight"
+        Me.nupButtonImageHeight.Size = New System.Drawing.Size(38, 21)
+        Me.nupButtonImageHeight.TabIndex = 14
+        Me.nupButtonImageHeight.Value = New Decimal(New Integer() {5, 0, 0, 0})
         '
         'grpSize
         '
-        Me.grpSize.Controls.Add(Me.nup1)
+        Me.grpSize.Controls.Add(Me.nupMenuIconWidth)
         Me.grpSize.Controls.Add(Me.lblX)
-        Me.grpSize.Controls.Add(Me.nup2)
+        Me.grpSize.Controls.Add(Me.nupMenuIconHeight)
         Me.grpSize.Location = New System.Drawing.Point(6, 121)
         Me.grpSize.Name = "grpSize"
         Me.grpSize.Size = New System.Drawing.Size(187, 49)
@@ -211,14 +211,14 @@ Partial Class frmSettings
         Me.grpSize.TabStop = False
         Me.grpSize.Text = "Size image in menu:"
         '
-        'nup1
+        'nupMenuIconWidth
         '
-        Me.nup1.Location = New System.Drawing.Point(34, 20)
-        Me.nup1.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
-        Me.nup1.Name = "nup1"
-        Me.nup1.Size = New System.Drawing.Size(42, 21)
-        Me.nup1.TabIndex = 10
-        Me.nup1.Value = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.nupMenuIconWidth.Location = New System.Drawing.Point(34, 20)
+        Me.nupMenuIconWidth.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.nupMenuIconWidth.Name = "nupMenuIconWidth"
+        Me.nupMenuIconWidth.Size = New System.Drawing.Size(42, 21)
+        Me.nupMenuIconWidth.TabIndex = 10
+        Me.nupMenuIconWidth.Value = New Decimal(New Integer() {5, 0, 0, 0})
         '
         'lblX
         '
@@ -229,14 +229,14 @@ Partial Class frmSettings
         Me.lblX.TabIndex = 9
         Me.lblX.Text = "x"
         '
-        'nup2
+        'nupMenuIconHeight
         '
-        Me.nup2.Location = New System.Drawing.Point(101, 20)
-        Me.nup2.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
-        Me.nup2.Name = "nup2"
-        Me.nup2.Size = New System.Drawing.Size(38, 21)
-        Me.nup2.TabIndex = 11
-        Me.nup2.Value = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.nupMenuIconHeight.Location = New System.Drawing.Point(101, 20)
+        Me.nupMenuIconHeight.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.nupMenuIconHeight.Name = "nupMenuIconHeight"
+        Me.nupMenuIconHeight.Size = New System.Drawing.Size(38, 21)
+        Me.nupMenuIconHeight.TabIndex = 11
+        Me.nupMenuIconHeight.Value = New Decimal(New Integer() {5, 0, 0, 0})
         '
         'chkMenuImage
         '
@@ -330,12 +330,12 @@ Partial Class frmSettings
         CType(Me.nupButton, System.ComponentModel.ISupportInitialize).EndInit()
         Me.grpImageSize.ResumeLayout(False)
         Me.grpImageSize.PerformLayout()
-        CType(Me.nupButtonImage1, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nupButtonImage2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nupButtonImageWidth, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nupButtonImageHeight, System.ComponentModel.ISupportInitialize).EndInit()
         Me.grpSize.ResumeLayout(False)
         Me.grpSize.PerformLayout()
-        CType(Me.nup1, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nup2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nupMenuIconWidth, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nupMenuIconHeight, System.ComponentModel.ISupportInitialize).EndInit()
         Me.grpOther.ResumeLayout(False)
         Me.grpLanguage.ResumeLayout(False)
         Me.ResumeLayout(False)
@@ -352,15 +352,15 @@ Partial Class frmSettings
     Friend WithEvents grpLanguage As System.Windows.Forms.GroupBox
     Friend WithEvents cmbLanguage As System.Windows.Forms.ComboBox
     Friend WithEvents lblX As System.Windows.Forms.Label
-    Friend WithEvents nup1 As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nup2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nupMenuIconWidth As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nupMenuIconHeight As System.Windows.Forms.NumericUpDown
     Friend WithEvents cmbMenuStyle As System.Windows.Forms.ComboBox
     Friend WithEvents chkMenuImage As System.Windows.Forms.CheckBox
     Friend WithEvents grpSize As System.Windows.Forms.GroupBox
     Friend WithEvents grpImageSize As System.Windows.Forms.GroupBox
-    Friend WithEvents nupButtonImage1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nupButtonImageWidth As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents nupButtonImage2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nupButtonImageHeight As System.Windows.Forms.NumericUpDown
     Friend WithEvents grpButtonSize As System.Windows.Forms.GroupBox
     Friend WithEvents grpMenuStyle As System.Windows.Forms.GroupBox
     Friend WithEvents nupButton As System.Windows.Forms.NumericUpDown

@@ -21,8 +21,8 @@ Public Class frmSettings
         End Select
 
         RegistryKey.SetValue("Menu", cmbMenuStyle.Text.ToString())
-        RegistryKey.SetValue("MenuIconSizeWidth", nup1.Value.ToString())
-        RegistryKey.SetValue("MenuIconSizeHeight", nup2.Value.ToString())
+        RegistryKey.SetValue("MenuIconSizeWidth", nupMenuIconWidth.Value.ToString())
+        RegistryKey.SetValue("MenuIconSizeHeight", nupMenuIconHeight.Value.ToString())
         Select Case chkMenuImage.Checked
             Case False
                 RegistryKey.SetValue("MenuShowImage", "No")
@@ -47,8 +47,8 @@ Public Class frmSettings
             Case boo
                 RegistryKey.SetValue("ButtonShowImage", "Yes")
         End Select
-        RegistryKey.SetValue("ButtonImageSizeWidth", nupButtonImage1.Value.ToString())
-        RegistryKey.SetValue("ButtonImageSizeHeight", nupButtonImage2.Value.ToString())
+        RegistryKey.SetValue("ButtonImageSizeWidth", nupButtonImageWidth.Value.ToString())
+        RegistryKey.SetValue("ButtonImageSizeHeight", nupButtonImageHeight.Value.ToString())
         RegistryKey.SetValue("ButtonHeight", nupButton.Value.ToString())
         Select Case chkAutoResize.Checked
             Case False

@@ -232,18 +232,18 @@ Module mdlSettings
         ' NumericUpDown.Value throws if the number is outside its Minimum and Maximum. The error
         ' is skipped, so the control keeps its old value while the menu still uses the stored
         ' size.
-        frmSettings.nup1.Value = Val(reg.GetValue("MenuIconSizeWidth", "25"))
+        frmSettings.nupMenuIconWidth.Value = Val(reg.GetValue("MenuIconSizeWidth", "25"))
         vrt.Width = Val(reg.GetValue("MenuIconSizeWidth", "25"))
-        frmSettings.nup2.Value = Val(reg.GetValue("MenuIconSizeHeight", "25"))
+        frmSettings.nupMenuIconHeight.Value = Val(reg.GetValue("MenuIconSizeHeight", "25"))
         ' vrt is a Size structure, so the menu gets its own copy and reusing vrt below does not
         ' change it.
         frmMain.pmnuContext.ImageScalingSize = vrt
 
         '----------------------- Buttons load ------------------------'
         vrt.Height = Val(reg.GetValue("ButtonImageSizeHeight", "25"))
-        frmSettings.nupButtonImage1.Value = Val(reg.GetValue("ButtonImageSizeWidth", "25"))
+        frmSettings.nupButtonImageWidth.Value = Val(reg.GetValue("ButtonImageSizeWidth", "25"))
         vrt.Width = Val(reg.GetValue("ButtonImageSizeWidth", "25"))
-        frmSettings.nupButtonImage2.Value = Val(reg.GetValue("ButtonImageSizeHeight", "25"))
+        frmSettings.nupButtonImageHeight.Value = Val(reg.GetValue("ButtonImageSizeHeight", "25"))
         ' The size is set before any image is added, because changing an ImageList's ImageSize
         ' discards the images it already holds.
         frmMain.ImageList.ImageSize = vrt

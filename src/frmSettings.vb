@@ -1,7 +1,6 @@
 Public Class frmSettings
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim boo = True
         ' Every failing statement is skipped and the next one runs, so the dialog still reloads
         ' settings and closes even if a registry write fails.
         On Error Resume Next
@@ -10,41 +9,40 @@ Public Class frmSettings
             "SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List", True)
         ' All settings are stored as strings: flags as "Yes"/"No" and sizes as decimal text, for
         ' example 16 becomes "16". Each size is at least 5, the spinners' minimum.
-        RegistryKey.SetValue("Language", cmbLanguage.Text.ToString())
+        RegistryKey.SetValue("Language", cmbLanguage.Text)
 
-        ' boo is always True, so Case boo is the checked branch.
         Select Case chkGridShow.Checked
             Case False
                 RegistryKey.SetValue("ShowGrid", "No")
-            Case boo
+            Case True
                 RegistryKey.SetValue("ShowGrid", "Yes")
         End Select
 
-        RegistryKey.SetValue("Menu", cmbMenuStyle.Text.ToString())
+        RegistryKey.SetValue("Menu", cmbMenuStyle.Text)
         RegistryKey.SetValue("MenuIconSizeWidth", nupMenuIconWidth.Value.ToString())
         RegistryKey.SetValue("MenuIconSizeHeight", nupMenuIconHeight.Value.ToString())
         Select Case chkMenuImage.Checked
             Case False
                 RegistryKey.SetValue("MenuShowImage", "No")
-            Case boo
+            Case True
                 RegistryKey.SetValue("MenuShowImage", "Yes")
         End Select
         Select Case chkMemory.Checked
             Case False
                 RegistryKey.SetValue("Memory", "No")
-            Case boo
+            Case True
                 RegistryKey.SetValue("Memory", "Yes")
         End Select
         Select Case chkAdminCheck.Checked
             Case False
                 RegistryKey.SetValue("AdminCheck", "No")
-            Case boo
+            Case True
                 RegistryKey.SetValue("AdminCheck", "Yes")
         End Select
         Select Case chkButtonImage.Checked
             Case False
                 RegistryKey.SetValue("ButtonShowImage", "No")
-            Case boo
+            Case True
                 RegistryKey.SetValue("ButtonShowImage", "Yes")
         End Select
         RegistryKey.SetValue("ButtonImageSizeWidth", nupButtonImageWidth.Value.ToString())
@@ -53,7 +51,7 @@ Public Class frmSettings
         Select Case chkAutoResize.Checked
             Case False
                 RegistryKey.SetValue("ButtonStretch", "No")
-            Case boo
+            Case True
                 RegistryKey.SetValue("ButtonStretch", "Yes")
         End Select
 
@@ -69,7 +67,7 @@ Public Class frmSettings
                     RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\ControlPanel\NameSpace", True)
                     RegistryKey.DeleteSubKey("{D59F86C0-4FE2-4da8-B988-C967557F4A25}")
 
-                Case boo ' Add Icon form CPL
+                Case True ' Add Icon form CPL
                     RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("CLSID", True)
                     ' Each subkey is created first and then reopened for writing, because its
                     ' values and children can only be set on an open key.

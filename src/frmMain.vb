@@ -1,13 +1,10 @@
-Imports Microsoft.win32
+Imports Microsoft.Win32
 
 ''' <summary>
 ''' Main window. It shows one startup location at a time, selected by StartUp. It enables or
 ''' disables entries through their checkboxes, and moves, edits or launches the selected entry.
 ''' </summary>
 Public Class frmMain
-
-    Dim intValue As Integer
-    Dim blnRemove As Boolean
 
 #Region " FormClosing "
 
@@ -1056,7 +1053,7 @@ L0:
         objLocation.Y = 10
         Me.lstView.Location = objLocation
         ' Keeps 30 pixels plus the button height free below the list for the button row.
-        Me.lstView.Height = PanelRight.Height - CInt(button_height) - 30
+        Me.lstView.Height = PanelRight.Height - button_height - 30
         Me.lstView.Width = PanelRight.Width - 20
 
         If button_stretch Then

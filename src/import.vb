@@ -29,7 +29,7 @@ Module mdlStartUpAll
         intFileCount = Files.Count
         ' Dir with a folder path starts a file enumeration, and each later Dir() call returns the
         ' next name; the loop runs once per file counted by the FileSystemObject.
-        Dim R As String = Dir(GetStartUpAllFolder() + "\").ToString
+        Dim R As String = Dir(GetStartUpAllFolder() + "\")
         For i = 1 To intFileCount
             ' Shortcuts show their name without ".lnk", and the path column shows the shortcut's
             ' target followed by its arguments.
@@ -59,7 +59,6 @@ Module mdlStartUpAll
         Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim s(ActiveTaskRegistry.ValueCount) As String
         s = ActiveTaskRegistry.GetValueNames
-        i = 0
         For i = 0 To ActiveTaskRegistry.ValueCount - 1
             frmMain.lstView.Items.Add(s(i))
             frmMain.lstView.Items.Item(intFileCount + i).Checked = False
@@ -165,7 +164,7 @@ Module mdlStartUpUser
         Dim Files As IWshRuntimeLibrary.Files = objFolder.Files
         Dim intFileCount, i As Integer
         intFileCount = Files.Count
-        Dim R As String = Dir(GetStartUpUserFolder() + "\").ToString
+        Dim R As String = Dir(GetStartUpUserFolder() + "\")
         For i = 1 To intFileCount
             If Microsoft.VisualBasic.Right(R, 4) = ".lnk" Then
                 frmMain.lstView.Items.Add(Microsoft.VisualBasic.Left(R, Microsoft.VisualBasic.Len(R) - 4))
@@ -185,7 +184,6 @@ Module mdlStartUpUser
         Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim s(ActiveTaskRegistry.ValueCount) As String
         s = ActiveTaskRegistry.GetValueNames
-        i = 0
         For i = 0 To ActiveTaskRegistry.ValueCount - 1
             frmMain.lstView.Items.Add(s(i))
             frmMain.lstView.Items.Item(intFileCount + i).Checked = False

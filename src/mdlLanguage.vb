@@ -355,7 +355,6 @@ Module mdlLanguage
         Dim F As Folder
         Dim FSO As FileSystemObject
         Dim nCount As Integer, i As Integer
-        Dim oShell As New WshShell
         Dim strBuf As String
 
         ' On Error Resume Next covers a missing folder: the count stays 0, and after Clear the
@@ -371,7 +370,7 @@ Module mdlLanguage
 
         ' Dir with a folder path returns the first file name. Each later call with no argument
         ' returns the next one, and "" once the folder is exhausted.
-        strBuf = Dir((My.Application.Info.DirectoryPath & "\Language\")).ToString
+        strBuf = Dir(My.Application.Info.DirectoryPath & "\Language\")
 
         For i = 1 To nCount
             ' The extension test ignores case because of Option Compare Text, so ".LNG" files are

@@ -1,5 +1,5 @@
 Module mdlOther
-    Public strPath As String, intIndex As Integer, strName As String
+    Public strPath As String, strName As String
     Public blnHKLMRight As Boolean
     ''' <summary>
     ''' The location currently shown. SendTo sets it to whichever list it reloads last.

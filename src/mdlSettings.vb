@@ -464,7 +464,7 @@ Module mdlSettings
         Dim reg As RegistryKey
         reg = Registry.CurrentUser.OpenSubKey("SOFTWARE\" & "© Ivanov Pyotr Sergeevich" & "\" & "StartUp List")
 
-        SizeName = Val(reg.GetValue("NameColumnSize".ToString, "250"))
-        SizePath = Val(reg.GetValue("PathColumnSize".ToString, "250"))
+        SizeName = Val(reg.GetValue("NameColumnSize", "250"))
+        SizePath = Val(reg.GetValue("PathColumnSize", "250"))
     End Sub
 End Module

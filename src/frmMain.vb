@@ -285,15 +285,15 @@ Public Class frmMain
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
 
-        ' With nothing selected, SelectedItems(0) throws and the jump to L0 skips the dialog. The
-        ' name and path are placed in frmEdit before it opens.
-        On Error GoTo L0
+        ' With nothing selected, SelectedItems(0) throws and the jump to Error1 skips the dialog.
+        ' The name and path are placed in frmEdit before it opens.
+        On Error GoTo Error1
 
         frmEdit.txtName.Text = Me.lstView.SelectedItems(0).SubItems(0).Text
         frmEdit.txtPath.Text = Me.lstView.SelectedItems(0).SubItems(1).Text
 
         frmEdit.ShowDialog()
-L0:
+Error1:
     End Sub
 
 #End Region
@@ -533,11 +533,11 @@ L0:
     ''' Acts on strName and strPath as the timer last captured them, not on the selection read here,
     ''' so they can lag the current selection by up to one tick of 100 ms. A checked item is an
     ''' enabled entry and is removed; an unchecked one is restored. Nothing selected makes
-    ''' SelectedItems(0) throw, which jumps to L0 with nothing changed.
+    ''' SelectedItems(0) throw, which jumps to Error1 with nothing changed.
     ''' </summary>
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
 
-        On Error GoTo L0
+        On Error GoTo Error1
 
         ' The checkbox state decides the action. The same handler serves the Remove button, the
         ' Remove menu and the Restore menu.
@@ -680,7 +680,7 @@ L0:
             End Select
 
         End If
-L0:
+Error1:
     End Sub
 
 

@@ -74,7 +74,7 @@ Module mdlStartUpAll
     ''' raises.
     ''' </summary>
     Public Function CreateStartUpAllKey(ByVal Name As String, ByVal Path As String) As Boolean
-        On Error GoTo L0
+        On Error GoTo Error1
         Dim wsh As New IWshRuntimeLibrary.WshShell
         Dim oShLink As IWshRuntimeLibrary.WshShortcut = wsh.CreateShortcut(GetStartUpAllFolder() + "\" + Name + ".lnk")
         oShLink.TargetPath = Path
@@ -82,7 +82,7 @@ Module mdlStartUpAll
         CreateStartUpAllKey = True
         oShLink.Save()
         Exit Function
-L0:
+Error1:
         CreateStartUpAllKey = False
     End Function
     ''' <summary>
@@ -90,7 +90,7 @@ L0:
     ''' appended. The file is deleted before its target is recorded.
     ''' </summary>
     Public Function DeleteStartUpAllKey(ByVal Name As String, ByVal Path As String) As Boolean
-        On Error GoTo L0
+        On Error GoTo Error1
         If Not FileExist(GetStartUpAllFolder() + "\" + Name) Then
             If FileExist(GetStartUpAllFolder() + "\" + Name + ".lnk") Then
                 Name = Name + ".lnk"
@@ -107,14 +107,14 @@ L0:
         End If
         ActiveTaskRegistry.SetValue(Name, Path)
         Exit Function
-L0:
+Error1:
         DeleteStartUpAllKey = False
     End Function
     ''' <summary>
     ''' Rebuilds Name.lnk from the recorded target. Only the target path is set on the new shortcut.
     ''' </summary>
     Public Function RestoreStartUpAllKey(ByVal Name As String) As Boolean
-        On Error GoTo L0
+        On Error GoTo Error1
         Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim wsh As New IWshRuntimeLibrary.WshShell
         Dim oShLink As IWshRuntimeLibrary.WshShortcut = wsh.CreateShortcut(GetStartUpAllFolder() + "\" + Name + ".lnk")
@@ -126,7 +126,7 @@ L0:
         ' available to restore later.
         ActiveTaskRegistry.DeleteValue(Name)
         Return True
-L0:
+Error1:
         RestoreStartUpAllKey = False
     End Function
     ''' <summary>
@@ -134,11 +134,11 @@ L0:
     ''' is touched.
     ''' </summary>
     Public Function DeleteStartUpAllMainKey(ByVal Name As String) As Boolean
-        On Error GoTo L0
+        On Error GoTo Error1
         Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         ActiveTaskRegistry.DeleteValue(Name)
         Return True
-L0:
+Error1:
         Return False
     End Function
 End Module
@@ -194,7 +194,7 @@ Module mdlStartUpUser
         frmMain.lstView.Sorting = System.Windows.Forms.SortOrder.Ascending
     End Sub
     Public Function CreateStartUpUserKey(ByVal Name As String, ByVal Path As String) As Boolean
-        On Error GoTo L0
+        On Error GoTo Error1
         Dim wsh As New IWshRuntimeLibrary.WshShell
         Dim oShLink As IWshRuntimeLibrary.WshShortcut = wsh.CreateShortcut(GetStartUpUserFolder() + "\" + Name + ".lnk")
         oShLink.TargetPath = Path
@@ -202,11 +202,11 @@ Module mdlStartUpUser
         CreateStartUpUserKey = True
         oShLink.Save()
         Exit Function
-L0:
+Error1:
         CreateStartUpUserKey = False
     End Function
     Public Function DeleteStartUpUserKey(ByVal Name As String, ByVal Path As String) As Boolean
-        On Error GoTo L0
+        On Error GoTo Error1
         If Not FileExist(GetStartUpUserFolder() + "\" + Name) Then
             If FileExist(GetStartUpUserFolder() + "\" + Name + ".lnk") Then
                 Name = Name + ".lnk"
@@ -222,11 +222,11 @@ L0:
         End If
         ActiveTaskRegistry.SetValue(Name, Path)
         Exit Function
-L0:
+Error1:
         DeleteStartUpUserKey = False
     End Function
     Public Function RestoreStartUpUserKey(ByVal Name As String) As Boolean
-        On Error GoTo L0
+        On Error GoTo Error1
         Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim wsh As New IWshRuntimeLibrary.WshShell
         Dim oShLink As IWshRuntimeLibrary.WshShortcut = wsh.CreateShortcut(GetStartUpUserFolder() + "\" + Name + ".lnk")
@@ -236,15 +236,15 @@ L0:
         oShLink.Save()
         ActiveTaskRegistry.DeleteValue(Name)
         Return True
-L0:
+Error1:
         RestoreStartUpUserKey = False
     End Function
     Public Function DeleteStartUpUserMainKey(ByVal Name As String) As Boolean
-        On Error GoTo L0
+        On Error GoTo Error1
         Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         ActiveTaskRegistry.DeleteValue(Name)
         Return True
-L0:
+Error1:
         Return False
     End Function
 End Module

@@ -1066,38 +1066,38 @@ Error1:
             Me.PanelDownRight.Location = objLocation
             Me.PanelDownRight.Width = PanelRight.Width - 10
 
-            Dim sngTemp As Integer
+            Dim intButtonWidth As Integer
             ' Five equal buttons share the panel width, less 40 for the gaps. For a panel 604
             ' wide, CInt(564 / 5) = CInt(112.8) = 113. The buttons then start at 0, 123, 241, 359
             ' and 477, and the last one ends at 590.
-            sngTemp = CInt((Me.PanelDownRight.Width - 40) / 5)
+            intButtonWidth = CInt((Me.PanelDownRight.Width - 40) / 5)
 
             objLocation.Y = 7
             objLocation.X = 0
             Me.btnNew.Location = objLocation
-            Me.btnNew.Width = sngTemp
+            Me.btnNew.Width = intButtonWidth
 
             objLocation.Y = 7
             ' The first gap is 10 pixels and the rest are 5, so the offsets are s + 10, 2s + 15,
             ' 3s + 20 and 4s + 25.
-            objLocation.X = sngTemp + 10
+            objLocation.X = intButtonWidth + 10
             Me.btnEdit.Location = objLocation
-            Me.btnEdit.Width = sngTemp
+            Me.btnEdit.Width = intButtonWidth
 
             objLocation.Y = 7
-            objLocation.X = sngTemp * 2 + 15
+            objLocation.X = intButtonWidth * 2 + 15
             Me.btnRun.Location = objLocation
-            Me.btnRun.Width = sngTemp
+            Me.btnRun.Width = intButtonWidth
 
             objLocation.Y = 7
-            objLocation.X = sngTemp * 3 + 20
+            objLocation.X = intButtonWidth * 3 + 20
             Me.btnRefresh.Location = objLocation
-            Me.btnRefresh.Width = sngTemp
+            Me.btnRefresh.Width = intButtonWidth
 
             objLocation.Y = 7
-            objLocation.X = sngTemp * 4 + 25
+            objLocation.X = intButtonWidth * 4 + 25
             Me.btnRemove.Location = objLocation
-            Me.btnRemove.Width = sngTemp
+            Me.btnRemove.Width = intButtonWidth
 
         Else
 

@@ -4,8 +4,8 @@ Module mdlStartUpAll
     Public Function GetStartUpAllFolder() As String
         ' Reads the all-users startup folder path from the "Common Startup" value under the
         ' machine-wide Shell Folders key, opened read-only.
-        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", False)
-        Return ActiveTaskRegistry.GetValue("Common Startup").ToString
+        Dim Key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", False)
+        Return Key.GetValue("Common Startup").ToString
     End Function
     Public Sub GetStartUpAllList()
         ' Any failing step is skipped and the next one runs, so one unreadable file or a missing
@@ -56,14 +56,14 @@ Module mdlStartUpAll
         intFileCount = frmMain.lstView.Items.Count
         ' Disabled entries are kept as registry values, with the display name as the value name
         ' and the target as its data, and they are listed unchecked.
-        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
-        Dim s(ActiveTaskRegistry.ValueCount) As String
-        s = ActiveTaskRegistry.GetValueNames
-        For i = 0 To ActiveTaskRegistry.ValueCount - 1
-            frmMain.lstView.Items.Add(s(i))
+        Dim KeyDeleted As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
+        Dim NamesDeleted(KeyDeleted.ValueCount) As String
+        NamesDeleted = KeyDeleted.GetValueNames
+        For i = 0 To KeyDeleted.ValueCount - 1
+            frmMain.lstView.Items.Add(NamesDeleted(i))
             frmMain.lstView.Items.Item(intFileCount + i).Checked = False
             frmMain.lstView.Items.Item(intFileCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
-            R = ActiveTaskRegistry.GetValue(s(i))
+            R = KeyDeleted.GetValue(NamesDeleted(i))
             frmMain.lstView.Items.Item(intFileCount + i).SubItems.Item(1).Text = R
         Next
         ' Sorting is switched on only after every index-based access is done.
@@ -100,12 +100,12 @@ Error1:
         Dim objFile As IWshRuntimeLibrary.File = objFS.GetFile(GetStartUpAllFolder() + "\" + Name)
         objFile.Delete()
         DeleteStartUpAllKey = True
-        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
+        Dim KeyDeleted As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         ' The value name is stored without ".lnk" because the restore step always appends it.
         If Microsoft.VisualBasic.Right(Name, 4) = ".lnk" Then
             Name = Microsoft.VisualBasic.Left(Name, Microsoft.VisualBasic.Len(Name) - 4)
         End If
-        ActiveTaskRegistry.SetValue(Name, Path)
+        KeyDeleted.SetValue(Name, Path)
         Exit Function
 Error1:
         DeleteStartUpAllKey = False
@@ -115,16 +115,16 @@ Error1:
     ''' </summary>
     Public Function RestoreStartUpAllKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
+        Dim KeyDeleted As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim wsh As New IWshRuntimeLibrary.WshShell
         Dim oShLink As IWshRuntimeLibrary.WshShortcut = wsh.CreateShortcut(GetStartUpAllFolder() + "\" + Name + ".lnk")
-        oShLink.TargetPath = ActiveTaskRegistry.GetValue(Name)
+        oShLink.TargetPath = KeyDeleted.GetValue(Name)
         oShLink.Description = "This shorchut restored by StartUp List"
         RestoreStartUpAllKey = True
         oShLink.Save()
         ' The record is removed only after Save succeeds, so a failed save keeps the entry
         ' available to restore later.
-        ActiveTaskRegistry.DeleteValue(Name)
+        KeyDeleted.DeleteValue(Name)
         Return True
 Error1:
         RestoreStartUpAllKey = False
@@ -135,8 +135,8 @@ Error1:
     ''' </summary>
     Public Function DeleteStartUpAllMainKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim ActiveTaskRegistry As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
-        ActiveTaskRegistry.DeleteValue(Name)
+        Dim KeyDeleted As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
+        KeyDeleted.DeleteValue(Name)
         Return True
 Error1:
         Return False
@@ -148,8 +148,8 @@ End Module
 ''' </summary>
 Module mdlStartUpUser
     Public Function GetStartUpUserFolder() As String
-        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", False)
-        Return ActiveTaskRegistry.GetValue("Startup").ToString
+        Dim Key As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", False)
+        Return Key.GetValue("Startup").ToString
     End Function
     Public Sub GetStartUpUserList()
         On Error Resume Next
@@ -181,14 +181,14 @@ Module mdlStartUpUser
             R = Dir()
         Next
         intFileCount = frmMain.lstView.Items.Count
-        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
-        Dim s(ActiveTaskRegistry.ValueCount) As String
-        s = ActiveTaskRegistry.GetValueNames
-        For i = 0 To ActiveTaskRegistry.ValueCount - 1
-            frmMain.lstView.Items.Add(s(i))
+        Dim KeyDeleted As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
+        Dim NamesDeleted(KeyDeleted.ValueCount) As String
+        NamesDeleted = KeyDeleted.GetValueNames
+        For i = 0 To KeyDeleted.ValueCount - 1
+            frmMain.lstView.Items.Add(NamesDeleted(i))
             frmMain.lstView.Items.Item(intFileCount + i).Checked = False
             frmMain.lstView.Items.Item(intFileCount + i).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
-            R = ActiveTaskRegistry.GetValue(s(i))
+            R = KeyDeleted.GetValue(NamesDeleted(i))
             frmMain.lstView.Items.Item(intFileCount + i).SubItems.Item(1).Text = R
         Next
         frmMain.lstView.Sorting = System.Windows.Forms.SortOrder.Ascending
@@ -216,33 +216,33 @@ Error1:
         Dim objFile As IWshRuntimeLibrary.File = objFS.GetFile(GetStartUpUserFolder() + "\" + Name)
         objFile.Delete()
         DeleteStartUpUserKey = True
-        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
+        Dim KeyDeleted As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         If Microsoft.VisualBasic.Right(Name, 4) = ".lnk" Then
             Name = Microsoft.VisualBasic.Left(Name, Microsoft.VisualBasic.Len(Name) - 4)
         End If
-        ActiveTaskRegistry.SetValue(Name, Path)
+        KeyDeleted.SetValue(Name, Path)
         Exit Function
 Error1:
         DeleteStartUpUserKey = False
     End Function
     Public Function RestoreStartUpUserKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
+        Dim KeyDeleted As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
         Dim wsh As New IWshRuntimeLibrary.WshShell
         Dim oShLink As IWshRuntimeLibrary.WshShortcut = wsh.CreateShortcut(GetStartUpUserFolder() + "\" + Name + ".lnk")
-        oShLink.TargetPath = ActiveTaskRegistry.GetValue(Name)
+        oShLink.TargetPath = KeyDeleted.GetValue(Name)
         oShLink.Description = "This shorchut restored by StartUp List"
         RestoreStartUpUserKey = True
         oShLink.Save()
-        ActiveTaskRegistry.DeleteValue(Name)
+        KeyDeleted.DeleteValue(Name)
         Return True
 Error1:
         RestoreStartUpUserKey = False
     End Function
     Public Function DeleteStartUpUserMainKey(ByVal Name As String) As Boolean
         On Error GoTo Error1
-        Dim ActiveTaskRegistry As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
-        ActiveTaskRegistry.DeleteValue(Name)
+        Dim KeyDeleted As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\StartUp", True)
+        KeyDeleted.DeleteValue(Name)
         Return True
 Error1:
         Return False

@@ -10,10 +10,10 @@ Module mdlHKLMRunservices
         Dim RegistryDeleted As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\© Ivanov Pyotr Sergeevich\StartUp List\Deleted\Registry\RunServices", False)
         Dim Path As String
         Dim LiveCount As Integer
-        Dim Sub1(Registry.ValueCount) As String
-        Sub1 = Registry.GetValueNames
-        Dim Sub2(RegistryDeleted.ValueCount) As String
-        Sub2 = RegistryDeleted.GetValueNames
+        Dim Names(Registry.ValueCount) As String
+        Names = Registry.GetValueNames
+        Dim NamesDeleted(RegistryDeleted.ValueCount) As String
+        NamesDeleted = RegistryDeleted.GetValueNames
         Dim a As Integer
         Dim b As Integer
         'Update ListView
@@ -26,7 +26,7 @@ Module mdlHKLMRunservices
         frmMain.lstView.Columns.Add(LANG_MAIN_LISTCOLUMNSPATH, SizePath, HorizontalAlignment.Left)
         For a = 0 To Registry.ValueCount - 1 'Add data to listview
             'Add data to listview
-            frmMain.lstView.Items.Add(Sub1(a))
+            frmMain.lstView.Items.Add(Names(a))
             frmMain.lstView.Items.Item(a).Checked = True
             frmMain.lstView.Items.Item(a).SubItems.Add(LANG_MAIN_LISTCOLUMNSPATH)
             'Geting path from value
@@ -36,7 +36,7 @@ Module mdlHKLMRunservices
         ' The rows added above, none when the live key is missing.
         LiveCount = frmMain.lstView.Items.Count
         For b = 0 To RegistryDeleted.ValueCount - 1
-            frmMain.lstView.Items.Add(Sub2(b))
+            frmMain.lstView.Items.Add(NamesDeleted(b))
             ' Held entries come after the live ones, so their index is offset by the live value
             ' count.
             frmMain.lstView.Items.Item(LiveCount + b).Checked = False

@@ -1,4 +1,4 @@
-Module mdlHKLMRunservices
+Module mdlHKLMRunServices
     ''' <summary>
     ''' Fills the main list view with the live RunServices values, checked, followed by the entries
     ''' kept in the holding area, unchecked.

@@ -62,8 +62,8 @@ Module mdlSettings
             blnHKLMRight = True
         End If
 
-        Dim vrt As Size
-        Dim vrtPosition As Point
+        Dim objSize As Size
+        Dim objLocation As Point
 
         '----------------------- Load settings -----------------------
         If reg.GetValue("Memory") <> "No" Then
@@ -195,9 +195,9 @@ Module mdlSettings
             frmMain.Height = Val(reg.GetValue("WindowHeight"))
             frmMain.Width = Val(reg.GetValue("WindowWidth"))
 
-            vrtPosition.X = Val(reg.GetValue("WindowLeft"))
-            vrtPosition.Y = Val(reg.GetValue("WindowTop"))
-            frmMain.Location = vrtPosition
+            objLocation.X = Val(reg.GetValue("WindowLeft"))
+            objLocation.Y = Val(reg.GetValue("WindowTop"))
+            frmMain.Location = objLocation
         Else
             ' With Memory set to "No", the HKLM Run list is always shown and the saved window size
             ' and position are ignored.
@@ -228,25 +228,25 @@ Module mdlSettings
         End Select
 
         '------------------------ Menu icons ----------------------------'
-        vrt.Height = Val(reg.GetValue("MenuIconSizeHeight", "25"))
+        objSize.Height = Val(reg.GetValue("MenuIconSizeHeight", "25"))
         ' NumericUpDown.Value throws if the number is outside its Minimum and Maximum. The error
         ' is skipped, so the control keeps its old value while the menu still uses the stored
         ' size.
         frmSettings.nupMenuIconWidth.Value = Val(reg.GetValue("MenuIconSizeWidth", "25"))
-        vrt.Width = Val(reg.GetValue("MenuIconSizeWidth", "25"))
+        objSize.Width = Val(reg.GetValue("MenuIconSizeWidth", "25"))
         frmSettings.nupMenuIconHeight.Value = Val(reg.GetValue("MenuIconSizeHeight", "25"))
-        ' vrt is a Size structure, so the menu gets its own copy and reusing vrt below does not
-        ' change it.
-        frmMain.pmnuContext.ImageScalingSize = vrt
+        ' objSize is a Size structure, so the menu gets its own copy and reusing objSize below does
+        ' not change it.
+        frmMain.pmnuContext.ImageScalingSize = objSize
 
         '----------------------- Buttons load ------------------------'
-        vrt.Height = Val(reg.GetValue("ButtonImageSizeHeight", "25"))
+        objSize.Height = Val(reg.GetValue("ButtonImageSizeHeight", "25"))
         frmSettings.nupButtonImageWidth.Value = Val(reg.GetValue("ButtonImageSizeWidth", "25"))
-        vrt.Width = Val(reg.GetValue("ButtonImageSizeWidth", "25"))
+        objSize.Width = Val(reg.GetValue("ButtonImageSizeWidth", "25"))
         frmSettings.nupButtonImageHeight.Value = Val(reg.GetValue("ButtonImageSizeHeight", "25"))
         ' The size is set before any image is added, because changing an ImageList's ImageSize
         ' discards the images it already holds.
-        frmMain.ImageList.ImageSize = vrt
+        frmMain.ImageList.ImageSize = objSize
         ' The order of adding fixes the indexes: New 0, Edit 1, Run 2, Refresh 3, Remove 4,
         ' Restore 5. If a file is missing, its Add is skipped and every later image moves down one
         ' index.
@@ -327,9 +327,9 @@ Module mdlSettings
 
         '---------------------- Main menu show icons -----------------------'
         If reg.GetValue("MenuShowImage") = "No" Then
-            vrt.Height = 0
-            vrt.Width = 0
-            frmMain.pmnuContext.ImageScalingSize = vrt
+            objSize.Height = 0
+            objSize.Width = 0
+            frmMain.pmnuContext.ImageScalingSize = objSize
             frmSettings.chkMenuImage.Checked = False
         Else : frmSettings.chkMenuImage.Checked = True
         End If
